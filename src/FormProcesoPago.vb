@@ -1,0 +1,5 @@
+''' <summary>
+''' Holds no code of its own; the designer part defines its controls.
+''' </summary>
+Public Class FormProcesoPago
+End Class
