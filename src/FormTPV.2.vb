@@ -123,26 +123,26 @@ Partial Public Class FormTPV
                     ' A negative result counts as a failed attempt. Zero or more means the machine
                     ' answered, and the value is stored as its pending prize.
                     If Saldo > -1 Then
-                        Maquinas(num).IntentosConexion = 0
+                        Maquinas(num).IntentosDeConexion = 0
                         Maquinas(num).conectada = True
                         Maquinas(num).premio = Saldo
                     Else
                         AddLog("Respueste invalida en la máquina número" & num)
-                        Maquinas(num).IntentosConexion += 1
+                        Maquinas(num).IntentosDeConexion += 1
                     End If
 
 
                 Else
 
                     AddLog("Not hay ping con la máquina número" & num)
-                    Maquinas(num).IntentosConexion += 1
+                    Maquinas(num).IntentosDeConexion += 1
 
                 End If
 
                 ' A machine is marked disconnected only after three failed checks in a row,
                 ' because any success resets the counter to 0. Until then it keeps its previous
                 ' state.
-                If Maquinas(num).IntentosConexion > 2 Then
+                If Maquinas(num).IntentosDeConexion > 2 Then
                     Maquinas(num).conectada = False
                 End If
             Else
@@ -437,6 +437,20 @@ Partial Public Class FormTPV
         MyLabelArray((num * 3) - 1).BackColor = Color.White
 
         MyLabelArray((num * 3) - 1).Visible = False
+    End Sub
+
+    Public Sub MaquinaConPremio(ByVal num As Integer, ByVal premio As Integer)
+        Maquinas(num).PremioPendiente = True
+        Maquinas(num).premio = premio
+
+        MyControlArray(num).BackColor = Color.Yellow
+
+        MyLabelArray((num * 3) - 1).Font = New Font(New FontFamily("Arial"), 12.0!, FontStyle.Bold)
+        MyLabelArray((num * 3) - 1).ForeColor = Color.Red
+        MyLabelArray((num * 3) - 1).BackColor = Color.Yellow
+        MyLabelArray((num * 3) - 1).Text = "Premio " & premio.ToString
+
+        MyLabelArray((num * 3) - 1).Visible = True
     End Sub
 
     Private Function CerraronCajaNube() As Boolean

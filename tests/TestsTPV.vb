@@ -1,0 +1,16 @@
+Imports RALLALIX.My
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class TestsTPV
+
+    <Fact>
+    Public Sub MaquinaConCajaCerradaAvisa()
+        MySettings.Default.CajaAbierta = False
+        FormularioTpv = New FormTPV
+        Dim botones As New ButtonsArray(New Form)
+        Dim textos = Responder(Sub() botones.ClickHandler(botones(0), EventArgs.Empty))
+        Assert.Equal({"La caja está cerrada."}, textos)
+    End Sub
+
+End Class

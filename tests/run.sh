@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Compila y ejecuta las pruebas con xunit bajo Mono y Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+dotnet build tests -v q -nologo
+export LANG=es_DO.UTF-8 MONO_IOMAP=all XDG_DATA_HOME=$(mktemp -d)
+cd tests/bin/Debug/net48
+xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll
