@@ -193,7 +193,7 @@ Public Class FormMonitorSerie
         Dim pProcess As New Process()
         Dim pinfo As New ProcessStartInfo("cmd.exe")
         ' Only the parsed address text reaches the command line.
-        pinfo.Arguments = "/c ""ping " + (direccion.ToString & "")
+        pinfo.Arguments = "/c ""ping " + (direccion.ToString & """")
         pProcess.StartInfo = pinfo
         pProcess.Start()
 

@@ -311,9 +311,9 @@ Partial Public Class FormTPV
         End If
 
 
-        ' If the cloud reports the register as closed, it is closed locally before the message is
+        ' If the cloud reports the open register as closed, it is closed locally before the message is
         ' shown.
-        If CerraronCajaNube() Then
+        If My.Settings.CajaAbierta AndAlso CerraronCajaNube() Then
             Dim msg As String = "LA CAJA HA EXPIRADO Y SE HA CERRADO AUTOMÁTICAMENTE"
             CerrarCaja()
             MsgBox(msg, MsgBoxStyle.Critical, "ATENCION")
