@@ -507,9 +507,9 @@ Partial Class FormTPV
         Me.GrupoSuperUsuario.Controls.Add(Me.Button2)
         Me.GrupoSuperUsuario.Controls.Add(Me.Button3)
         Me.GrupoSuperUsuario.Controls.Add(Me.rtLog)
-        Me.GrupoSuperUsuario.Location = New System.Drawing.Point(760, 8)
+        Me.GrupoSuperUsuario.Location = New System.Drawing.Point(750, 8)
         Me.GrupoSuperUsuario.Name = "GrupoSuperUsuario"
-        Me.GrupoSuperUsuario.Size = New System.Drawing.Size(480, 310)
+        Me.GrupoSuperUsuario.Size = New System.Drawing.Size(420, 310)
         Me.GrupoSuperUsuario.Text = "Super Usuario"
         '
         'Label15
@@ -612,29 +612,29 @@ Partial Class FormTPV
         '
         Me.rtLog.Location = New System.Drawing.Point(10, 140)
         Me.rtLog.Name = "rtLog"
-        Me.rtLog.Size = New System.Drawing.Size(460, 160)
+        Me.rtLog.Size = New System.Drawing.Size(400, 160)
         Me.rtLog.TabIndex = 22
         '
         'PanelLog
         '
         Me.PanelLog.Controls.Add(Me.RichTextLog)
-        Me.PanelLog.Location = New System.Drawing.Point(760, 330)
+        Me.PanelLog.Location = New System.Drawing.Point(750, 330)
         Me.PanelLog.Name = "PanelLog"
-        Me.PanelLog.Size = New System.Drawing.Size(480, 400)
+        Me.PanelLog.Size = New System.Drawing.Size(420, 400)
         '
         'RichTextLog
         '
         Me.RichTextLog.Location = New System.Drawing.Point(0, 0)
         Me.RichTextLog.Name = "RichTextLog"
-        Me.RichTextLog.Size = New System.Drawing.Size(480, 400)
+        Me.RichTextLog.Size = New System.Drawing.Size(420, 400)
         Me.RichTextLog.TabIndex = 23
         '
         'RichTextTicket
         '
         Me.RichTextTicket.Visible = False
-        Me.RichTextTicket.Location = New System.Drawing.Point(760, 740)
+        Me.RichTextTicket.Location = New System.Drawing.Point(750, 740)
         Me.RichTextTicket.Name = "RichTextTicket"
-        Me.RichTextTicket.Size = New System.Drawing.Size(480, 100)
+        Me.RichTextTicket.Size = New System.Drawing.Size(420, 100)
         Me.RichTextTicket.TabIndex = 24
         '
         'FlotMenuMaquina
@@ -738,8 +738,7 @@ Partial Class FormTPV
         '
         'FormTPV
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1264, 985)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.Panel1)

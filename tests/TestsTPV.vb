@@ -4,6 +4,10 @@ Imports RALLALIX.My
 
 Public Class TestsTPV
 
+    Public Sub New()
+        Configurar()
+    End Sub
+
     <Fact>
     Public Sub MaquinaConCajaCerradaAvisa()
         MySettings.Default.CajaAbierta = False
