@@ -282,9 +282,12 @@ Partial Public Class FormTPV
 
                         Dim textoCuadre As String = "LA CAJA HA EXPIRADO Y SE HA CERRADO AUTOMÁTICAMENTE"
                         ' The till is closed before the message box appears. MsgBox blocks this
-                        ' loop, so no further checks run until it is dismissed.
-                        CerrarCaja()
-                        MsgBox(textoCuadre, MsgBoxStyle.Critical, "ATENCION")
+                        ' loop, so no further checks run until it is dismissed. Both run on the
+                        ' form's thread.
+                        Me.Invoke(Sub()
+                                      CerrarCaja()
+                                      MsgBox(textoCuadre, MsgBoxStyle.Critical, "ATENCION")
+                                  End Sub)
 
                     End If
 

@@ -21,7 +21,7 @@ Public Module Ayuda
                                        If Not f.Modal OrElse Not vistos.Add(f) Then Continue For
                                        If f.GetType().Name = "MessageBoxForm" Then
                                            textos.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                           f.DialogResult = respuesta
+                                           f.BeginInvoke(Sub() f.DialogResult = respuesta)
                                        ElseIf alAbrir IsNot Nothing Then
                                            alAbrir(f)
                                        End If

@@ -200,4 +200,169 @@ Public Class TestsTrabajos
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CajaCerradaEnLaNubeSeCierraEnLocalConSuMensaje()
+        Dim tpv = AbrirTpv(True)
+        Try
+            Consultar(True, "UPDATE cajas SET estado_caja = 0 WHERE id_caja = @p0", MySettings.Default.NCaja)
+            Dim textos = Responder(Sub() Esperar(Function() Not MySettings.Default.CajaAbierta AndAlso tpv.lblNCaja.Text = "Caja Cerrada", 25))
+            Assert.False(MySettings.Default.CajaAbierta)
+            Assert.True(Esperar(Function() textos.Contains("LA CAJA HA EXPIRADO Y SE HA CERRADO AUTOMÁTICAMENTE")))
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ActualizarTotalYCambiarUsuario()
+        Dim tpv = AbrirTpv(True)
+        Try
+            Consultar(False, "INSERT INTO ventas (id_caja, NVenta, id_instalacion, id_empleado, importe, hora, fecha, ventapago, confirmado) VALUES (@p0, 1, 201, 8, 1500, '10:00:00', @p1, 'venta', 0)", MySettings.Default.NCaja, Today)
+            tpv.cmdSync.PerformClick()
+            Assert.Equal("1,500.00 RD$", tpv.txtTotal.Text)
+            Responder(Sub() tpv.cmdUsuario.PerformClick(), alAbrir:=Sub(f)
+                                                                        Dim login = DirectCast(f, FormLogin)
+                                                                        login.txtUsuario.Text = "cajero"
+                                                                        login.txtPass.Text = "cajero"
+                                                                        login.BeginInvoke(Sub() login.cmdAceptar.PerformClick())
+                                                                    End Sub)
+            Assert.Equal("Juan Pérez", tpv.lblNombreUsuario.Text)
+            Assert.False(CambiandoUsuario)
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConfigurarBaseDeDatosSinInstanciasNiAutenticacionDeWindows()
+        Dim config As New FormConfigDB
+        Assert.Equal({"No existen instancias instaladas de SQL Server."}, Responder(Sub() config.Show()))
+        Assert.Equal(0, config.cboInstancias.Items.Count)
+        Assert.StartsWith("Error al conectar: ", Responder(Sub() config.cmdConectar.PerformClick()).Single())
+        config.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RecaudacionMuestraDiasSinRecaudarYFechaAnterior()
+        Dim tpv = AbrirTpv()
+        Try
+            MaquinaActual.Posicion = 3
+            Dim recaudacion As New FormRecaudacion
+            recaudacion.Show()
+            Assert.Equal("12", recaudacion.lblDiasSinRec.Text)
+            Assert.Equal(Today.AddDays(-12).ToString(), recaudacion.lblRecAnterior.Text)
+            Assert.Equal("Banca Los Prados", recaudacion.lblNombreBanca.Text)
+            recaudacion.Close()
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PropiedadesDeMaquinaYConfiguracionDeRed()
+        Dim tpv = AbrirTpv()
+        Try
+            MaquinaActual.Posicion = 6
+            Dim propiedades As FormPropMaquina = Nothing
+            Responder(Sub() tpv.mnuItmPropiedades.PerformClick(), alAbrir:=Sub(f)
+                                                                               propiedades = DirectCast(f, FormPropMaquina)
+                                                                               f.Close()
+                                                                           End Sub)
+            Assert.Equal("Propiedades máquina 6", propiedades.Text)
+            Assert.Contains("Puerto: 9006", propiedades.lstPropiedades.Items.Cast(Of String))
+            Dim red As New FormConfiguracion
+            red.Show()
+            Assert.Contains("Base de datos nube: Conectada", red.lstPropiedades.Items.Cast(Of String))
+            red.Close()
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MonitorSerieListaElPuertoDelModulo()
+        Dim monitor As New FormMonitorSerie
+        monitor.Show()
+        Assert.Contains("/dev/ttyUSB0", monitor.cmbPort.Items.Cast(Of String))
+        Assert.False(monitor.cmdLeer.Enabled)
+        monitor.Close()
+    End Sub
+
+    <Fact>
+    Public Sub VentaManualDelSupervisorSeGuardaEnLocalYEnLaNube()
+        Dim tpv = AbrirTpv(True)
+        Try
+            Dim login2 As New FormLogin2
+            login2.Show()
+            login2.txtUsuario.Text = "supervisor"
+            login2.txtPass.Text = "supervisor"
+            Dim textos = Responder(Sub() login2.cmdAceptar.PerformClick(), alAbrir:=Sub(f)
+                                                                                    Dim manual = DirectCast(f, FormVentaPagoManual)
+                                                                                    manual.cboNCaja.SelectedIndex = 0
+                                                                                    Disparar(manual.cboNCaja, "OnSelectionChangeCommitted", EventArgs.Empty)
+                                                                                    manual.cboNMaquina.SelectedIndex = 1
+                                                                                    manual.txtMonto.Text = "300"
+                                                                                    manual.cboVentaPago.SelectedIndex = 0
+                                                                                    manual.BeginInvoke(Sub() manual.cmdAceptar.PerformClick())
+                                                                                End Sub)
+            Assert.Contains("El registro se ha insertado correctamente", textos)
+            Assert.Equal(300, CInt(Consultar(False, "SELECT importe FROM ventas WHERE id_caja = @p0", MySettings.Default.NCaja)))
+            Assert.Equal(300, CInt(Consultar(True, "SELECT importe FROM VentasManuales WHERE id_caja = @p0 AND id_instalacion = 202", MySettings.Default.NCaja)))
+            Assert.Equal("300.00 RD$", tpv.txtTotal.Text)
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogSeMuestraYSeAbreEnElBlocDeNotas()
+        Dim tpv = AbrirTpv()
+        Try
+            tpv.chkVerLog.Checked = True
+            Assert.True(tpv.RichTextLog.Visible)
+            tpv.cmdLog.PerformClick()
+            Assert.True(Esperar(Function() Process.GetProcessesByName("xmessage").Any()))
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SuperUsuarioConectaEnviaYCompruebaMaquinas()
+        Dim tpv = AbrirTpv()
+        Try
+            tpv.txtIp.Text = "127.0.0.1"
+            tpv.txtPuerto.Text = "9005"
+            Assert.Equal({"Conectado"}, Responder(Sub() tpv.btnConectar.PerformClick()))
+            Assert.True(tpv.btnEnviar.Enabled)
+            tpv.btnEnviar.PerformClick()
+            Assert.True(Application.OpenForms.OfType(Of FormEnviarCreditos).Any())
+            tpv.btnConectar.PerformClick()
+            Assert.Equal("Conectar", tpv.btnConectar.Text)
+            Dim entradas As Integer = Maquina(4, "lce")
+            tpv.Button2.PerformClick()
+            Assert.Equal(entradas + 10, Maquina(4, "lce"))
+            Maquinas(2).conectada = False
+            tpv.Button1.PerformClick()
+            Assert.True(Maquinas(2).conectada)
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TicketDeCajaSeAbre()
+        Dim tpv = AbrirTpv()
+        Try
+            Dim abierto As Form = Nothing
+            Responder(Sub() tpv.TicketCajaToolStripMenuItem.PerformClick(), alAbrir:=Sub(f)
+                                                                                        abierto = f
+                                                                                        f.Close()
+                                                                                    End Sub)
+            Assert.IsType(Of FormTicketCaja)(abierto)
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
 End Class

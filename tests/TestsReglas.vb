@@ -1,0 +1,108 @@
+Imports RALLALIX.My
+
+''' <summary>
+''' Reglas y caminos de error que comprueba el código de los trabajos.
+''' </summary>
+Public Class TestsReglas
+
+    Public Sub New()
+        Configurar()
+    End Sub
+
+    <Fact>
+    Public Sub VentaRechazaMaquinaDesconectadaYMasDe1000()
+        Dim tpv = AbrirTpv(True)
+        Try
+            Assert.True(Esperar(Function() Maquinas(1).conectada))
+            Dim botones As New ButtonsArray(New Form)
+            Maquinas(1).conectada = False
+            Assert.Equal({"La máquina no está conectada."}, Responder(Sub() botones.ClickHandler(botones(0), EventArgs.Empty)))
+            MaquinaActual.Posicion = 1
+            Dim entradas As Integer = Maquina(1, "lce")
+            Dim venta As New FormVenta
+            venta.Show()
+            For i As Integer = 1 To 3
+                venta.BotonCreditos3.PerformClick()
+            Next
+            Assert.Equal({"No se permite acreditar mas de 1000 RD$"}, Responder(Sub() venta.cmdAcreditar.PerformClick()))
+            Assert.Equal(entradas, Maquina(1, "lce"))
+            venta.BotonBorrar.PerformClick()
+            Assert.False(venta.cmdAcreditar.Enabled)
+            venta.Close()
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PagoSinPremioAvisaYNoGuardaNada()
+        Dim tpv = AbrirTpv(True)
+        Try
+            MaquinaActual.Posicion = 4
+            Dim textos = Responder(Sub()
+                                       Dim pago As New FormPago
+                                       pago.Show()
+                                       Esperar(Function() pago.IsDisposed)
+                                   End Sub)
+            Assert.Equal({"No hay ningun pago pendiente."}, textos)
+            Assert.Equal(0, CInt(Consultar(False, "SELECT COUNT(*) FROM ventas WHERE id_caja = @p0", MySettings.Default.NCaja)))
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NoSeAbreCajaSiLaBancaYaTieneUnaAbierta()
+        Consultar(True, "INSERT INTO cajas (id_banca, fechahora_apertura, estado_caja, abierta_por) VALUES (1, GETDATE(), 1, 7)")
+        Dim tpv = AbrirTpv()
+        Try
+            Dim textos = Responder(Sub() tpv.cmdCaja.PerformClick())
+            Assert.Equal({"¿Está seguro de abrir caja?", "No se puede abrir caja, ya hay una caja abierta en esta banca."}, textos)
+            Assert.False(MySettings.Default.CajaAbierta)
+        Finally
+            Consultar(True, "UPDATE cajas SET estado_caja = 0 WHERE estado_caja = 1")
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VentaManualPideNivel3YCompruebaLosCampos()
+        Dim tpv = AbrirTpv()
+        Try
+            Dim login2 As New FormLogin2
+            login2.Show()
+            login2.txtUsuario.Text = "cajero"
+            login2.txtPass.Text = "cajero"
+            Assert.Equal({"No está autorizado para realizar ventas o pagos manuales."}, Responder(Sub() login2.cmdAceptar.PerformClick()))
+            login2.Close()
+            Dim manual As New FormVentaPagoManual
+            manual.Show()
+            Dim aceptar = Function() Responder(Sub() manual.cmdAceptar.PerformClick()).Single()
+            Assert.Equal("No hay ninguna caja seleccionada.", aceptar())
+            manual.cboNCaja.SelectedIndex = 0
+            Assert.Equal("No se ha seleccionado el número de máquina.", aceptar())
+            manual.cboNMaquina.SelectedIndex = 0
+            Assert.Equal("El campo monto está vacio.", aceptar())
+            manual.txtMonto.Text = "12a"
+            Assert.Equal("El monto no es válido.", aceptar())
+            manual.txtMonto.Text = "120"
+            Assert.Equal("No se ha seleccionado si es venta o pago.", aceptar())
+            manual.Close()
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CajeroLeeContadoresPeroNoLosPuedeGuardar()
+        Sesion("cajero")
+        MaquinaActual.Posicion = 2
+        Dim contadores As New FormContadores
+        contadores.Show()
+        Assert.True(Esperar(Function() contadores.btnLeer.Enabled))
+        Assert.Equal(Maquina(2, "lcs").ToString, contadores.txtContadorSalida.Text)
+        Assert.False(contadores.cmdGuardar.Enabled)
+        contadores.Close()
+    End Sub
+
+End Class
