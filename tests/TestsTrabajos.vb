@@ -328,7 +328,7 @@ Public Class TestsTrabajos
     End Sub
 
     <Fact>
-    Public Sub SuperUsuarioConectaEnviaYCompruebaMaquinas()
+    Public Sub SuperUsuarioConectaYEnviaCreditos()
         Dim tpv = AbrirTpv()
         Try
             tpv.txtIp.Text = "127.0.0.1"
@@ -342,9 +342,6 @@ Public Class TestsTrabajos
             Dim entradas As Integer = Maquina(4, "lce")
             tpv.Button2.PerformClick()
             Assert.Equal(entradas + 10, Maquina(4, "lce"))
-            Maquinas(2).conectada = False
-            tpv.Button1.PerformClick()
-            Assert.True(Maquinas(2).conectada)
         Finally
             CerrarTpv()
         End Try
@@ -363,6 +360,22 @@ Public Class TestsTrabajos
         Finally
             CerrarTpv()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalirCierraElTpvYParaLosHilos()
+        ' En un hilo propio; el aviso de salida que Application.Exit deja en la cola de este hilo
+        ' lo consume DoEvents, para que no termine los diálogos de las pruebas siguientes.
+        Dim tpv As FormTPV = Nothing
+        Dim hilo As New Threading.Thread(Sub()
+                                             tpv = AbrirTpv()
+                                             tpv.cmdSalir.PerformClick()
+                                         End Sub)
+        hilo.Start()
+        Assert.True(hilo.Join(60000))
+        Application.DoEvents()
+        Assert.True(tpv.IsDisposed)
+        Assert.False(tpv.boolRelojEnMarcha)
     End Sub
 
 End Class

@@ -10,6 +10,6 @@ cp stubs/RALLALIX.exe.config tests/bin/Debug/net48/RALLALIX.Tests.dll.config
 export LANG=es_DO.UTF-8 MONO_IOMAP=all XDG_DATA_HOME=$(mktemp -d)
 cd tests/bin/Debug/net48
 estado=0
-xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll -xml resultados.xml || estado=$?
+xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll -xml resultados.xml ${XUNIT_OPCIONES:-} || estado=$?
 sed -n 's/.*<assembly .* passed="\([0-9]*\)" failed="\([0-9]*\)".*/\1 passed, \2 failed/p' resultados.xml
 exit $estado
