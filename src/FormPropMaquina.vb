@@ -2,6 +2,7 @@
 ''' Muestra los datos de la máquina actual.
 ''' </summary>
 Public Class FormPropMaquina
+    Inherits FormPropiedades
 
     Private Sub FormPropMaquina_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim m As Maquina = Maquinas(MaquinaActual.Posicion)
@@ -15,9 +16,5 @@ Public Class FormPropMaquina
         lstPropiedades.Items.Add("Valor token: " & m.ValorToken)
         lstPropiedades.Items.Add("Conectada: " & If(m.conectada, "Sí", "No"))
         lstPropiedades.Items.Add("Premio pendiente: " & m.premio)
-    End Sub
-
-    Private Sub cmdCerrar_Click(sender As Object, e As EventArgs) Handles cmdCerrar.Click
-        Me.Close()
     End Sub
 End Class

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class FormPropMaquina
+Partial Class FormPropiedades
     Inherits System.Windows.Forms.Form
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
@@ -43,7 +43,7 @@ Partial Class FormPropMaquina
         Me.cmdCerrar.Text = "Cerrar"
         Me.cmdCerrar.UseVisualStyleBackColor = True
         '
-        'FormPropMaquina
+        'FormPropiedades
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -51,9 +51,9 @@ Partial Class FormPropMaquina
         Me.Controls.Add(Me.lstPropiedades)
         Me.Controls.Add(Me.cmdCerrar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.Name = "FormPropMaquina"
+        Me.Name = "FormPropiedades"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Propiedades máquina"
+        Me.Text = "Propiedades"
         Me.ResumeLayout(False)
 
     End Sub
