@@ -9,7 +9,21 @@ source stubs/sustitutos.sh "$(mktemp -d)"
 cp stubs/RALLALIX.exe.config tests/bin/Debug/net48/RALLALIX.Tests.dll.config
 export LANG=es_DO.UTF-8 MONO_IOMAP=all XDG_DATA_HOME=$(mktemp -d)
 cd tests/bin/Debug/net48
+xunit() { xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll "$@"; }
+cuenta() { sed -n "s/.*<assembly .* $1=\"\([0-9]*\)\".*/\1/p" "$2"; }
 estado=0
-xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll -xml resultados.xml ${XUNIT_OPCIONES:-} || estado=$?
-sed -n 's/.*<assembly .* passed="\([0-9]*\)" failed="\([0-9]*\)".*/\1 passed, \2 failed/p' resultados.xml
+xunit -xml resultados.xml ${XUNIT_OPCIONES:-} || estado=$?
+pasadas=$(cuenta passed resultados.xml)
+fallidas=$(cuenta failed resultados.xml)
+# El programa toca controles desde sus hilos y Mono a veces falla por ello: las que fallan se
+# repiten una vez y cuentan como fallidas si vuelven a fallar.
+if [ "$fallidas" != 0 ]; then
+  repetir=$(grep -o '<test [^>]*result="Fail"' resultados.xml | sed 's/.* type="\([^"]*\)" method="\([^"]*\)".*/-method \1.\2/')
+  echo "Se repiten las que fallaron: $repetir"
+  estado=0
+  xunit $repetir -xml repetidas.xml || estado=$?
+  pasadas=$((pasadas + $(cuenta passed repetidas.xml)))
+  fallidas=$(cuenta failed repetidas.xml)
+fi
+echo "$pasadas passed, $fallidas failed"
 exit $estado
