@@ -9,7 +9,8 @@ source stubs/sustitutos.sh "$(mktemp -d)"
 cp stubs/RALLALIX.exe.config tests/bin/Debug/net48/RALLALIX.Tests.dll.config
 export LANG=es_DO.UTF-8 MONO_IOMAP=all XDG_DATA_HOME=$(mktemp -d)
 cd tests/bin/Debug/net48
-xunit() { xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll "$@"; }
+paquetes=$(dotnet nuget locals global-packages -l | sed "s/^[^:]*: //")
+xunit() { xvfb-run -a mono "$paquetes/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll "$@"; }
 cuenta() { sed -n "s/.*<assembly .* $1=\"\([0-9]*\)\".*/\1/p" "$2"; }
 estado=0
 xunit -xml resultados.xml ${XUNIT_OPCIONES:-} || estado=$?
