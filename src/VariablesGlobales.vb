@@ -221,15 +221,8 @@ Public Module VariablesGlobales
     End Function
 
     Public Function ComprobarUsuarioNube(ByVal usuario As String, ByVal password As String) As Integer
-        Dim cn As New SqlConnection(My.Settings.CadenaConexionNube)
-        Dim cmd As New SqlCommand("SELECT COUNT(*) FROM Usuarios WHERE (NombreUsuario = @usuario AND Password = @password)", cn)
-        cmd.Parameters.AddWithValue("@usuario", usuario)
-        cmd.Parameters.AddWithValue("@password", password)
         Try
-            cn.Open()
-            Dim total As Integer = CInt(cmd.ExecuteScalar)
-            cn.Close()
-            Return total
+            Return CInt(UsuarioNube("COUNT(*)", usuario, password))
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Login")
             Return 0
@@ -252,18 +245,25 @@ Public Module VariablesGlobales
     End Function
 
     Public Function NivelUsuario(ByVal usuario As String, ByVal password As String) As Integer
-        Dim cn As New SqlConnection(My.Settings.CadenaConexionNube)
-        Dim cmd As New SqlCommand("SELECT Nivel FROM Usuarios WHERE (NombreUsuario = @usuario AND Password = @password)", cn)
-        cmd.Parameters.AddWithValue("@usuario", usuario)
-        cmd.Parameters.AddWithValue("@password", password)
         Try
-            cn.Open()
-            Dim nivel As Integer = CInt(cmd.ExecuteScalar)
-            cn.Close()
-            Return nivel
+            Return CInt(UsuarioNube("Nivel", usuario, password))
         Catch ex As SqlException
             Return 0
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Lee un campo (o COUNT(*)) de la fila de Usuarios de la nube con ese usuario y contraseña.
+    ''' </summary>
+    Private Function UsuarioNube(ByVal campo As String, ByVal usuario As String, ByVal password As String) As Object
+        Dim cn As New SqlConnection(My.Settings.CadenaConexionNube)
+        Dim cmd As New SqlCommand("SELECT " & campo & " FROM Usuarios WHERE (NombreUsuario = @usuario AND Password = @password)", cn)
+        cmd.Parameters.AddWithValue("@usuario", usuario)
+        cmd.Parameters.AddWithValue("@password", password)
+        cn.Open()
+        Dim valor As Object = cmd.ExecuteScalar
+        cn.Close()
+        Return valor
     End Function
 
     ''' <summary>
