@@ -105,4 +105,24 @@ Public Class TestsReglas
         contadores.Close()
     End Sub
 
+    <Fact>
+    Public Sub AlArrancarSoloSeCierraLaCajaAbiertaQueLaNubeCerro()
+        Const expirada As String = "LA CAJA HA EXPIRADO Y SE HA CERRADO AUTOMÁTICAMENTE"
+        Dim arrancar = Function()
+                           FormularioTpv = New FormTPV
+                           Return Responder(Sub() FormularioTpv.Show())
+                       End Function
+        AbrirTpv().Close()
+        Assert.DoesNotContain(expirada, arrancar())
+        Responder(Sub() FormularioTpv.cmdCaja.PerformClick())
+        FormularioTpv.Close()
+        Consultar(True, "UPDATE cajas SET estado_caja = 0 WHERE id_caja = @p0", MySettings.Default.NCaja)
+        Try
+            Assert.Contains(expirada, arrancar())
+            Assert.False(MySettings.Default.CajaAbierta)
+        Finally
+            CerrarTpv()
+        End Try
+    End Sub
+
 End Class
