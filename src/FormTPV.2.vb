@@ -54,7 +54,8 @@ Partial Public Class FormTPV
 
                     ' CheckMaquina runs even while the cash register is closed, so connection and
                     ' prize state stay current. Only the icons and prize labels wait until it
-                    ' opens.
+                    ' opens. They are changed on the form's thread.
+                    Me.Invoke(Sub()
                     If My.Settings.CajaAbierta Then
                         If Maquinas(i).conectada Then
                             HabilitarMaquina(i)
@@ -70,6 +71,7 @@ Partial Public Class FormTPV
                             MaquinaSinPremio(i)
                         End If
                     End If
+                              End Sub)
                 Next
 
 

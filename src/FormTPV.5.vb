@@ -302,12 +302,15 @@ Partial Public Class FormTPV
         Async Function() As Task
             While (True)
                 Await Task.Delay(1000)
+                ' The labels are written on the form's thread.
+                Me.Invoke(Sub()
                 lblHora.Text = Date.Now.ToLongTimeString
 
                 ' The date label is written only when the day changes.
                 If lblFecha.Text <> Now.ToShortDateString Then
                     lblFecha.Text = Now.ToShortDateString
                 End If
+                          End Sub)
 
 
             End While

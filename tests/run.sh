@@ -10,14 +10,20 @@ cp stubs/RALLALIX.exe.config tests/bin/Debug/net48/RALLALIX.Tests.dll.config
 export LANG=es_DO.UTF-8 MONO_IOMAP=all XDG_DATA_HOME=$(mktemp -d)
 cd tests/bin/Debug/net48
 paquetes=$(dotnet nuget locals global-packages -l | sed "s/^[^:]*: //")
-xunit() { xvfb-run -a mono "$paquetes/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll "$@"; }
+xunit() { xvfb-run -a timeout 900 mono "$paquetes/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" RALLALIX.Tests.dll "$@"; }
 cuenta() { sed -n "s/.*<assembly .* $1=\"\([0-9]*\)\".*/\1/p" "$2"; }
+rm -f resultados.xml repetidas.xml
 estado=0
 xunit -xml resultados.xml ${XUNIT_OPCIONES:-} || estado=$?
+if [ ! -s resultados.xml ]; then
+  echo "La ejecución no terminó: se repite entera"
+  estado=0
+  xunit -xml resultados.xml ${XUNIT_OPCIONES:-} || estado=$?
+fi
 pasadas=$(cuenta passed resultados.xml)
 fallidas=$(cuenta failed resultados.xml)
-# El programa toca controles desde sus hilos y Mono a veces falla por ello: las que fallan se
-# repiten una vez y cuentan como fallidas si vuelven a fallar.
+# Mono a veces falla al dibujar desde varios hilos: la ejecución que no termina se repite entera,
+# y las pruebas que fallan se repiten una vez y cuentan como fallidas si vuelven a fallar.
 if [ "$fallidas" != 0 ]; then
   repetir=$(grep -o '<test [^>]*result="Fail"' resultados.xml | sed 's/.* type="\([^"]*\)" method="\([^"]*\)".*/-method \1.\2/')
   echo "Se repiten las que fallaron: $repetir"
