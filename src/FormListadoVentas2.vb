@@ -112,6 +112,8 @@ Public Class FormListadoVentas2
             dap = New SqlDataAdapter(cms)
             dt = New DataTable
             dap.Fill(dt)
+            DataGridVentas.Columns.Clear()
+            DataGridVentas.AutoGenerateColumns = True
             DataGridVentas.DataSource = dt
             DataGridVentas.AutoGenerateColumns = False
             ' Columns are hidden and renamed by position, so the column order returned by
@@ -156,6 +158,7 @@ Public Class FormListadoVentas2
             dap = New SqlDataAdapter(cms)
             dt = New DataTable
             dap.Fill(dt)
+            DataGridVentas2.AutoGenerateColumns = True
             DataGridVentas2.DataSource = dt
             DataGridVentas2.AutoGenerateColumns = False
             DataGridVentas2.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight 'Alinear a la derecha

@@ -129,7 +129,6 @@ Public Class FormLogin2
             Else
                 If Not IsNothing(objDataReader) Then
                     Me.Close()
-                    Me.Dispose()
 
                     ' Only the first row of the reader is used.
                     objDataReader.Read()
@@ -152,6 +151,9 @@ Public Class FormLogin2
 
 
                     frm.ShowDialog()
+                    ' Disposed only once the manual window is closed: disposing the modal login
+                    ' first ends that window's modal loop at once under Mono.
+                    Me.Dispose()
                 Else
                     MsgBox("No se han podido recuperar los datos del Usuario: " & txtUsuario.Text)
                 End If

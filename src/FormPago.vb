@@ -8,7 +8,7 @@ Public Class FormPago
     Dim RealizandoPago As Boolean
 
     Private Sub FormPago_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' LeerPago runs on HiloLeerPago and sets control properties directly, so cross-thread
+        ' LeerPago runs on HiloLeerPago and sets control properties through Invoke; cross-thread
         ' checks are turned off for this form.
         Me.CheckForIllegalCrossThreadCalls = False
         txtcrd.BackColor = Color.White
@@ -37,7 +37,9 @@ Public Class FormPago
 
     Private Sub LeerPago()
         Dim ParcialLeido As Integer = -1
-
+        ' What LeerPago does to the form runs on the form's thread; the machine reads stay on
+        ' the caller's thread.
+        Me.Invoke(Sub()
         Me.cmdLeerPago.Enabled = False
         Me.txtcrd.BackColor = Color.White
         txtPago.BackColor = Color.White
@@ -45,9 +47,10 @@ Public Class FormPago
         lblconfirmado2.Visible = False
         cmdPagar.Enabled = False
         cmdTicket.Enabled = False
+                  End Sub)
         Try
 
-            DelayMs(500)
+            Thread.Sleep(500)
             Debug.Print("leyendo Pago")
 
             Dim maquina As New Slot
@@ -69,6 +72,7 @@ Public Class FormPago
 
             Debug.Print("Pago leido: " & ParcialLeido.ToString)
 
+            Me.Invoke(Sub()
             If ParcialLeido < 0 Then
 
                 MsgBox("Error Leyendo Pago, inténtelo mas tarde.")
@@ -94,11 +98,11 @@ Public Class FormPago
                 Me.cmdLeerPago.Enabled = True
 
             End If
-
+                      End Sub)
 
 
         Catch ex As Exception
-            MsgBox("Error Leyendo Pago, inténtelo mas tarde.")
+            If Not Me.IsDisposed Then Me.Invoke(Sub() MsgBox("Error Leyendo Pago, inténtelo mas tarde."))
         Finally
 
         End Try

@@ -71,7 +71,7 @@ Partial Public Class FormTPV
 
 
     Private Sub AddText(str As String)
-        rtLog.Text &= vbNewLine & " [" & Now & "]" & "   " & str
+        rtLog.AppendText(vbNewLine & " [" & Now & "]" & "   " & str)
         rtLog.ScrollToCaret()
     End Sub
 

@@ -77,7 +77,7 @@ Public Class FormVenta
     End Sub
     Private Sub FormVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' This form never resets this flag.
+        ' FormVenta_FormClosed resets this flag.
         VariablesGlobales.SocketOcupado = True
         ' Turns off the cross-thread check, so worker threads can change controls without Invoke.
         Control.CheckForIllegalCrossThreadCalls = False
@@ -614,7 +614,7 @@ Public Class FormVenta
     End Sub
 
     Private Sub FormVenta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-
+        VariablesGlobales.SocketOcupado = False
 
     End Sub
 

@@ -101,6 +101,10 @@ Public Module Ayuda
         Return FormularioTpv
     End Function
 
+    Public Function BotonMaquina(tpv As FormTPV, posicion As Integer) As Button
+        Return tpv.Controls.OfType(Of Button).First(Function(b) b.Size = New Size(106, 134) AndAlso b.Text = posicion.ToString)
+    End Function
+
     Public Sub CerrarTpv()
         If MySettings.Default.CajaAbierta Then Responder(Sub() FormularioTpv.cmdCaja.PerformClick())
         FormularioTpv.Close()

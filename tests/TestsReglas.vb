@@ -10,26 +10,34 @@ Public Class TestsReglas
     End Sub
 
     <Fact>
-    Public Sub VentaRechazaMaquinaDesconectadaYMasDe1000()
+    Public Sub VentaRechazaMaquinaDesconectadaYMasDe1000YAlCerrarSigueElSondeo()
         Dim tpv = AbrirTpv(True)
         Try
             Assert.True(Esperar(Function() Maquinas(1).conectada))
-            Dim botones As New ButtonsArray(New Form)
             Maquinas(1).conectada = False
-            Assert.Equal({"La máquina no está conectada."}, Responder(Sub() botones.ClickHandler(botones(0), EventArgs.Empty)))
-            MaquinaActual.Posicion = 1
+            Assert.Equal({"La máquina no está conectada."}, Responder(Sub() BotonMaquina(tpv, 1).PerformClick()))
+            Assert.True(Esperar(Function() Maquinas(1).conectada))
             Dim entradas As Integer = Maquina(1, "lce")
-            Dim venta As New FormVenta
-            venta.Show()
-            For i As Integer = 1 To 3
-                venta.BotonCreditos3.PerformClick()
-            Next
-            Assert.Equal({"No se permite acreditar mas de 1000 RD$"}, Responder(Sub() venta.cmdAcreditar.PerformClick()))
+            Dim borrado As Boolean = True
+            Dim textos = Responder(Sub() BotonMaquina(tpv, 1).PerformClick(), alAbrir:=Sub(f)
+                                                                                           Dim venta = DirectCast(f, FormVenta)
+                                                                                           For i As Integer = 1 To 3
+                                                                                               venta.BotonCreditos3.PerformClick()
+                                                                                           Next
+                                                                                           venta.BeginInvoke(Sub()
+                                                                                                                 venta.cmdAcreditar.PerformClick()
+                                                                                                                 venta.BotonBorrar.PerformClick()
+                                                                                                                 borrado = venta.cmdAcreditar.Enabled
+                                                                                                                 venta.Button2.PerformClick()
+                                                                                                             End Sub)
+                                                                                       End Sub)
+            Assert.Equal({"No se permite acreditar mas de 1000 RD$"}, textos)
             Assert.Equal(entradas, Maquina(1, "lce"))
-            venta.BotonBorrar.PerformClick()
-            Assert.False(venta.cmdAcreditar.Enabled)
-            venta.Close()
+            Assert.False(borrado)
+            DarPremio(3, 12)
+            Assert.True(Esperar(Function() BotonMaquina(tpv, 3).BackColor = Color.Yellow))
         Finally
+            Maquina(3, "bsp")
             CerrarTpv()
         End Try
     End Sub
@@ -39,13 +47,10 @@ Public Class TestsReglas
         Dim tpv = AbrirTpv(True)
         Try
             MaquinaActual.Posicion = 4
-            Dim textos = Responder(Sub()
-                                       Dim pago As New FormPago
-                                       pago.Show()
-                                       Esperar(Function() pago.IsDisposed)
-                                   End Sub)
-            Assert.Equal({"No hay ningun pago pendiente."}, textos)
+            Assert.Equal({"No hay ningun pago pendiente."}, Responder(Sub() tpv.mnuPagar.PerformClick()))
             Assert.Equal(0, CInt(Consultar(False, "SELECT COUNT(*) FROM ventas WHERE id_caja = @p0", MySettings.Default.NCaja)))
+            Dim hora As String = tpv.lblHora.Text
+            Assert.True(Esperar(Function() tpv.lblHora.Text <> hora, 5))
         Finally
             CerrarTpv()
         End Try
@@ -69,12 +74,16 @@ Public Class TestsReglas
     Public Sub VentaManualPideNivel3YCompruebaLosCampos()
         Dim tpv = AbrirTpv()
         Try
-            Dim login2 As New FormLogin2
-            login2.Show()
-            login2.txtUsuario.Text = "cajero"
-            login2.txtPass.Text = "cajero"
-            Assert.Equal({"No está autorizado para realizar ventas o pagos manuales."}, Responder(Sub() login2.cmdAceptar.PerformClick()))
-            login2.Close()
+            Dim textos = Responder(Sub() Disparar(tpv, "OnKeyDown", New KeyEventArgs(Keys.F5)), alAbrir:=Sub(f)
+                                                                                                     Dim login2 = DirectCast(f, FormLogin2)
+                                                                                                     login2.txtUsuario.Text = "cajero"
+                                                                                                     login2.txtPass.Text = "cajero"
+                                                                                                     login2.BeginInvoke(Sub()
+                                                                                                                            login2.cmdAceptar.PerformClick()
+                                                                                                                            login2.cmdCerrar.PerformClick()
+                                                                                                                        End Sub)
+                                                                                                 End Sub)
+            Assert.Equal({"No está autorizado para realizar ventas o pagos manuales."}, textos)
             Dim manual As New FormVentaPagoManual
             manual.Show()
             Dim aceptar = Function() Responder(Sub() manual.cmdAceptar.PerformClick()).Single()

@@ -79,11 +79,11 @@ Public Class TestsTrabajos
         Try
             Assert.True(Esperar(Function() Maquinas(1).conectada))
             Dim entradas As Integer = Maquina(1, "lce")
-            MaquinaActual.Posicion = 1
-            Dim venta As New FormVenta
-            venta.Show()
-            venta.BotonCreditos2.PerformClick()
-            Responder(Sub() venta.cmdAcreditar.PerformClick())
+            Responder(Sub() BotonMaquina(tpv, 1).PerformClick(), alAbrir:=Sub(f)
+                                                                           Dim venta = DirectCast(f, FormVenta)
+                                                                           venta.BotonCreditos2.PerformClick()
+                                                                           venta.BeginInvoke(Sub() venta.cmdAcreditar.PerformClick())
+                                                                       End Sub)
             Assert.Equal(entradas + 4, Maquina(1, "lce"))
             Assert.Equal(100, CInt(Consultar(False, "SELECT importe FROM ventas WHERE id_caja = @p0 AND ventapago = 'venta'", MySettings.Default.NCaja)))
             Assert.Equal("100.00 RD$", tpv.txtTotal.Text)
@@ -100,12 +100,14 @@ Public Class TestsTrabajos
         Dim tpv = AbrirTpv(True)
         Try
             DarPremio(2, 8)
-            Assert.True(Esperar(Function() Maquina(2, "ls") = 8))
-            MaquinaActual.Posicion = 2
-            Dim pago As New FormPago
-            pago.Show()
-            Assert.True(Esperar(Function() pago.cmdPagar.Enabled))
-            Dim textos = Responder(Sub() pago.cmdPagar.PerformClick())
+            Assert.True(Esperar(Function() BotonMaquina(tpv, 2).BackColor = Color.Yellow))
+            Dim textos = Responder(Sub() BotonMaquina(tpv, 2).PerformClick(), alAbrir:=Sub(f)
+                                                                                           Dim pago = DirectCast(f, FormPago)
+                                                                                           pago.BeginInvoke(Sub()
+                                                                                                                Esperar(Function() pago.cmdPagar.Enabled)
+                                                                                                                pago.cmdPagar.PerformClick()
+                                                                                                            End Sub)
+                                                                                       End Sub)
             Assert.Equal("Se van a pagar  40 de la máquina Nº 2", textos(0))
             Assert.Equal(0, Maquina(2, "ls"))
             Assert.Equal(-40, CInt(Consultar(False, "SELECT importe FROM ventas WHERE id_caja = @p0", MySettings.Default.NCaja)))
@@ -150,17 +152,26 @@ Public Class TestsTrabajos
         MySettings.Default.idBanca = "1"
         Dim reportes As New FormListadoVentas2
         reportes.Show()
+        For Each dias As Integer In {30, 7}
+            reportes.DateFechaInicio.Value = Today.AddDays(-dias)
+            reportes.cmdAceptar.PerformClick()
+            Dim desde As Date = Today.AddDays(-dias)
+            Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM cajas WHERE id_banca = 1 AND fechahora_apertura >= @p0", desde)), reportes.DataGridVentas.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal(FormatNumber(Consultar(True, "SELECT COALESCE(SUM(total_venta), 0) FROM cajas WHERE id_banca = 1 AND fechahora_apertura >= @p0", desde), 2), reportes.txtTotalCajas.Text)
+            Assert.Equal({"Nº de Caja", "Total Vendido", "ventas"}, {reportes.DataGridVentas.Columns(1).HeaderText, reportes.DataGridVentas.Columns(4).HeaderText, reportes.DataGridVentas.Columns(7).HeaderText})
+            Assert.Equal(8, reportes.DataGridVentas.Columns.Count)
+        Next
         reportes.DateFechaInicio.Value = Today.AddDays(-30)
         reportes.cmdAceptar.PerformClick()
-        Dim cajas As Integer = CInt(Consultar(True, "SELECT COUNT(*) FROM cajas WHERE id_banca = 1"))
-        Assert.Equal(cajas, reportes.DataGridVentas.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
-        Assert.Equal(FormatNumber(Consultar(True, "SELECT SUM(total_venta) FROM cajas WHERE id_banca = 1"), 2), reportes.txtTotalCajas.Text)
-        Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, 0))
-        Assert.True(reportes.DataGridVentas2.Visible)
-        Dim caja = reportes.DataGridVentas.Rows(0).Cells("CajaId").Value
-        Assert.Equal(FormatNumber(Consultar(True, "SELECT COALESCE(SUM(importe), 0) FROM ventas WHERE id_caja = @p0", caja), 2), reportes.txtTotalVentas.Text)
-        reportes.cmdVolverCajas.PerformClick()
-        Assert.True(reportes.DataGridVentas.Visible)
+        For fila As Integer = 0 To 1
+            Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, fila))
+            Assert.True(reportes.DataGridVentas2.Visible)
+            Dim caja = reportes.DataGridVentas.Rows(fila).Cells("CajaId").Value
+            Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM ventas WHERE id_caja = @p0", caja)), reportes.DataGridVentas2.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal(FormatNumber(Consultar(True, "SELECT COALESCE(SUM(importe), 0) FROM ventas WHERE id_caja = @p0", caja), 2), reportes.txtTotalVentas.Text)
+            reportes.cmdVolverCajas.PerformClick()
+            Assert.True(reportes.DataGridVentas.Visible)
+        Next
         reportes.Close()
     End Sub
 
@@ -292,19 +303,22 @@ Public Class TestsTrabajos
     Public Sub VentaManualDelSupervisorSeGuardaEnLocalYEnLaNube()
         Dim tpv = AbrirTpv(True)
         Try
-            Dim login2 As New FormLogin2
-            login2.Show()
-            login2.txtUsuario.Text = "supervisor"
-            login2.txtPass.Text = "supervisor"
-            Dim textos = Responder(Sub() login2.cmdAceptar.PerformClick(), alAbrir:=Sub(f)
-                                                                                    Dim manual = DirectCast(f, FormVentaPagoManual)
-                                                                                    manual.cboNCaja.SelectedIndex = 0
-                                                                                    Disparar(manual.cboNCaja, "OnSelectionChangeCommitted", EventArgs.Empty)
-                                                                                    manual.cboNMaquina.SelectedIndex = 1
-                                                                                    manual.txtMonto.Text = "300"
-                                                                                    manual.cboVentaPago.SelectedIndex = 0
-                                                                                    manual.BeginInvoke(Sub() manual.cmdAceptar.PerformClick())
-                                                                                End Sub)
+            Dim textos = Responder(Sub() Disparar(tpv, "OnKeyDown", New KeyEventArgs(Keys.F5)), alAbrir:=Sub(f)
+                                                                                                     If TypeOf f Is FormLogin2 Then
+                                                                                                         Dim login2 = DirectCast(f, FormLogin2)
+                                                                                                         login2.txtUsuario.Text = "supervisor"
+                                                                                                         login2.txtPass.Text = "supervisor"
+                                                                                                         login2.BeginInvoke(Sub() login2.cmdAceptar.PerformClick())
+                                                                                                         Return
+                                                                                                     End If
+                                                                                                     Dim manual = DirectCast(f, FormVentaPagoManual)
+                                                                                                     manual.cboNCaja.SelectedIndex = 0
+                                                                                                     Disparar(manual.cboNCaja, "OnSelectionChangeCommitted", EventArgs.Empty)
+                                                                                                     manual.cboNMaquina.SelectedIndex = 1
+                                                                                                     manual.txtMonto.Text = "300"
+                                                                                                     manual.cboVentaPago.SelectedIndex = 0
+                                                                                                     manual.BeginInvoke(Sub() manual.cmdAceptar.PerformClick())
+                                                                                                 End Sub)
             Assert.Contains("El registro se ha insertado correctamente", textos)
             Assert.Equal(300, CInt(Consultar(False, "SELECT importe FROM ventas WHERE id_caja = @p0", MySettings.Default.NCaja)))
             Assert.Equal(300, CInt(Consultar(True, "SELECT importe FROM VentasManuales WHERE id_caja = @p0 AND id_instalacion = 202", MySettings.Default.NCaja)))
@@ -320,6 +334,10 @@ Public Class TestsTrabajos
         Try
             tpv.chkVerLog.Checked = True
             Assert.True(tpv.RichTextLog.Visible)
+            tpv.AddLog("primera línea")
+            tpv.AddLog("segunda línea")
+            Dim texto As String = tpv.rtLog.Text
+            Assert.InRange(texto.IndexOf("primera línea"), 0, texto.IndexOf("segunda línea"))
             tpv.cmdLog.PerformClick()
             Assert.True(Esperar(Function() Process.GetProcessesByName("xmessage").Any()))
         Finally
