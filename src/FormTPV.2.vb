@@ -181,7 +181,8 @@ Partial Public Class FormTPV
                                       ' server time of 14:00 shows as 10:00. Keep both places in
                                       ' step.
                                       date1 = date1.AddHours(-4)
-                                      lblHoraFechaS.Text = date1.ToString
+                                      ' The label is written on the form's thread.
+                                      Me.Invoke(Sub() lblHoraFechaS.Text = date1.ToString)
 
 
                                       Threading.Thread.Sleep(3000)
@@ -294,6 +295,7 @@ Partial Public Class FormTPV
             End If
         End If
         LanzarActualizarReloj()
+        LanzarActualizarRelojServer()
         ' NumeroMaquinas must be set before RellenarDatos and before the loops below, which all
         ' run from 1 to NumeroMaquinas.
         NumeroMaquinas = TotalMaquinas()

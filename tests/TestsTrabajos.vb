@@ -26,7 +26,7 @@ Public Class TestsTrabajos
     End Sub
 
     <Fact>
-    Public Sub PantallaPrincipalMuestraBancaYUnBotonPorMaquina()
+    Public Sub PantallaPrincipalMuestraBancaUnBotonPorMaquinaYLaHoraDelServidor()
         Dim tpv = AbrirTpv()
         Try
             Assert.Equal("Banca Los Prados", tpv.lblBanca.Text)
@@ -35,6 +35,9 @@ Public Class TestsTrabajos
             Dim botones = tpv.Controls.OfType(Of Button).Where(Function(b) b.Size = New Size(106, 134)).Select(Function(b) b.Text)
             Assert.Equal({"1", "2", "3", "4", "5", "6"}, botones)
             Assert.True(ExisteCampo("CEntradasInicialesCaja"))
+            Dim horaServidor As String = tpv.lblHoraFechaS.Text
+            Assert.True(Esperar(Function() tpv.lblHoraFechaS.Text <> horaServidor, 8))
+            Assert.InRange(CDate(tpv.lblHoraFechaS.Text), Now.AddHours(-4).AddSeconds(-10), Now.AddHours(-4))
         Finally
             CerrarTpv()
         End Try
