@@ -155,7 +155,7 @@ Public Class TestsTrabajos
         MySettings.Default.idBanca = "1"
         Dim reportes As New FormListadoVentas2
         reportes.Show()
-        For Each dias As Integer In {30, 7}
+        For Each dias As Integer In {7, 30}
             reportes.DateFechaInicio.Value = Today.AddDays(-dias)
             reportes.cmdAceptar.PerformClick()
             Dim desde As Date = Today.AddDays(-dias)
@@ -164,8 +164,6 @@ Public Class TestsTrabajos
             Assert.Equal({"Nº de Caja", "Total Vendido", "ventas"}, {reportes.DataGridVentas.Columns(1).HeaderText, reportes.DataGridVentas.Columns(4).HeaderText, reportes.DataGridVentas.Columns(7).HeaderText})
             Assert.Equal(8, reportes.DataGridVentas.Columns.Count)
         Next
-        reportes.DateFechaInicio.Value = Today.AddDays(-30)
-        reportes.cmdAceptar.PerformClick()
         For fila As Integer = 0 To 1
             Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, fila))
             Assert.True(reportes.DataGridVentas2.Visible)
