@@ -8,19 +8,20 @@ Public Class FormConfigBanca
     ''' </summary>
     Private Sub insertarCliente(id As Integer)
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using con As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim comando As New Data.SqlClient.SqlCommand("INSERT INTO clientes (id_cliente) VALUES (@idCliente);", con)
             comando.Parameters.AddWithValue("@idCliente", id)
             con.Open()
             comando.ExecuteNonQuery()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Cliente")
         End Try
     End Sub
     Private Sub insertarBanca(idCliente As Integer, idBanca As String)
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using con As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim comando As New Data.SqlClient.SqlCommand("INSERT INTO bancas (id_cliente, id_banca) VALUES (@idCliente, @idBanca);", con)
             comando.Parameters.AddWithValue("@idCliente", idCliente)
             comando.Parameters.AddWithValue("@idBanca", idBanca)
@@ -28,39 +29,42 @@ Public Class FormConfigBanca
             con.Open()
             comando.ExecuteNonQuery()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Banca")
         End Try
     End Sub
     Private Sub insertarModelo(idModelo As Integer, Nombre As String)
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using con As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim comando As New Data.SqlClient.SqlCommand("INSERT INTO modelos (id_modelo, nombre) VALUES (@idModelo, @nombre);", con)
             comando.Parameters.AddWithValue("@idModelo", idModelo)
             comando.Parameters.AddWithValue("@nombre", Nombre)
             con.Open()
             comando.ExecuteNonQuery()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Modelo")
         End Try
     End Sub
     Private Sub insertarMaquina(IdMaquina As Integer, IdModelo As Integer)
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using con As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim comando As New Data.SqlClient.SqlCommand("INSERT INTO maquinas (id_maquina, id_modelo) VALUES (@idMaquina, @idModelo);", con)
             comando.Parameters.AddWithValue("@idMaquina", IdMaquina)
             comando.Parameters.AddWithValue("@idModelo", IdModelo)
             con.Open()
             comando.ExecuteNonQuery()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Máquina")
         End Try
     End Sub
     Private Sub insertarPosicion(idPosicion As Integer, idBanca As String, nposicion As Integer)
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using con As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim comando As New Data.SqlClient.SqlCommand("INSERT INTO posiciones (id_posicion, id_banca, nposicion) VALUES (@idPosicion, @idBanca, @nposicion);", con)
             comando.Parameters.AddWithValue("@idPosicion", idPosicion)
             comando.Parameters.AddWithValue("@idBanca", idBanca)
@@ -68,13 +72,14 @@ Public Class FormConfigBanca
             con.Open()
             comando.ExecuteNonQuery()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Posicion")
         End Try
     End Sub
     Private Sub insertarInstalacion(IdInstalacion As Integer, IdPosicion As Integer, IdMaquina As Integer)
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using con As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim comando As New Data.SqlClient.SqlCommand("INSERT INTO instalaciones (id_instalacion, id_posicion, id_maquina) VALUES (@idInstalacion, @idPosicion, @idMaquina);", con)
             comando.Parameters.AddWithValue("@idInstalacion", IdInstalacion)
             comando.Parameters.AddWithValue("@idPosicion", IdPosicion)
@@ -83,6 +88,7 @@ Public Class FormConfigBanca
             con.Open()
             comando.ExecuteNonQuery()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Instalación")
         End Try
@@ -94,13 +100,14 @@ Public Class FormConfigBanca
     Private Function NumeroMaquinas(id As String) As Integer
         Dim contador As Integer
         Try
-            Dim con As New SqlConnection(My.Settings.CadenaConexionNube)
+            Using con As New SqlConnection(My.Settings.CadenaConexionNube)
             Dim comando As New Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM maquinas_banca where (idBanca = @banca) AND PuntoDeVenta='1';", con)
             comando.Parameters.AddWithValue("@banca", id)
             con.Open()
             ' ExecuteScalar returns an Object, which is converted implicitly to Integer.
             contador = comando.ExecuteScalar()
             con.Close()
+            End Using
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Contando máquinas")
         End Try
@@ -191,6 +198,8 @@ Public Class FormConfigBanca
         Else
             MsgBox("No hay maquinas en esta banca")
         End If
+        readerDatos.Close()
+        con.Close()
     End Sub
     ''' <summary>
     ''' Lists only clients that have at least one point-of-sale position with an installed machine
@@ -278,6 +287,7 @@ Public Class FormConfigBanca
         mostrar.Parameters.Add(New SqlClient.SqlParameter("@posicionID", id))
         conexion.Open()
         Dim Contador As Integer = mostrar.ExecuteScalar()
+        conexion.Close()
         If Contador > 0 Then
             Return True
         Else
@@ -291,6 +301,7 @@ Public Class FormConfigBanca
         mostrar.Parameters.Add(New SqlClient.SqlParameter("@MaquinaID", id))
         conexion.Open()
         Dim Contador As Integer = mostrar.ExecuteScalar()
+        conexion.Close()
         If Contador > 0 Then
             Return True
         Else
@@ -304,6 +315,7 @@ Public Class FormConfigBanca
         mostrar.Parameters.Add(New SqlClient.SqlParameter("@BancaID", id))
         conexion.Open()
         Dim Contador As Integer = mostrar.ExecuteScalar()
+        conexion.Close()
         If Contador > 0 Then
             Return True
         Else
@@ -317,6 +329,7 @@ Public Class FormConfigBanca
         mostrar.Parameters.Add(New SqlClient.SqlParameter("@ClienteID", id))
         conexion.Open()
         Dim Contador As Integer = mostrar.ExecuteScalar()
+        conexion.Close()
         If Contador > 0 Then
             Return True
         Else
@@ -330,6 +343,7 @@ Public Class FormConfigBanca
         mostrar.Parameters.Add(New SqlClient.SqlParameter("@ModeloID", id))
         conexion.Open()
         Dim Contador As Integer = mostrar.ExecuteScalar()
+        conexion.Close()
         If Contador > 0 Then
             Return True
         Else
@@ -343,6 +357,7 @@ Public Class FormConfigBanca
         mostrar.Parameters.Add(New SqlClient.SqlParameter("@instalacionID", id))
         conexion.Open()
         Dim Contador As Integer = mostrar.ExecuteScalar()
+        conexion.Close()
         If Contador > 0 Then
             Return True
         Else
@@ -471,7 +486,7 @@ Public Class FormConfigBanca
         End If
 
         'Actualizando la banca
-        If MsgBox("¿Cambiar banca a " & cboBancas.SelectedValue & "-" & cboBancas.Text & "?") = MsgBoxResult.Ok Then
+        If MsgBox("¿Cambiar banca a " & cboBancas.SelectedValue & "-" & cboBancas.Text & "?", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             ' The chosen venue id is saved to settings before Estado is checked, so it persists
             ' even when a restart is required.
             My.Settings.idBanca = cboBancas.SelectedValue

@@ -181,6 +181,7 @@ Public Class FormConfigDB
                 devolver = True
                 cn = conexion.ConnectionString.ToString
                 MsgBox("Conexión correcta a" & cn)
+                conexion.Close()
 
             End If
         Catch ex As SqlException
@@ -204,7 +205,7 @@ Public Class FormConfigDB
         Dim devolver As Boolean
 
         cn = "Server=" & cboInstancias.Text & "; database=" & cboBases.Text & "; User Id=" &
-        txtUsuario.Text & "; Password=" & txtPass.Text & "; integrated security=yes"
+        txtUsuario.Text & "; Password=" & txtPass.Text & If(txtUsuario.Text = "", "; integrated security=yes", "; Persist Security Info=True")
         conexion = New SqlConnection(cn)
         ' This value is replaced again before saving, so it only lasts if the method stops early.
         My.Settings.CadenaConexionLocal = cn
@@ -216,6 +217,7 @@ Public Class FormConfigDB
                 devolver = True
                 cn = conexion.ConnectionString.ToString
                 MsgBox("Conexión correcta a" & cn)
+                conexion.Close()
 
             End If
         Catch ex As SqlException

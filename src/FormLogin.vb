@@ -55,11 +55,15 @@ Public Class FormLogin
 
             ' Nos queda saber si el login ha sido correcto o ha fallado
             If UsuarioValido Then
-                If UsuarioActual.Nombre = "Administrador" Then
+                If UserExist = 0 Then
                     UsuarioActual.IdUsuario = CStr(0)
                 Else
                     UsuarioActual.NombreUsuario = usuario
                     DatosUsuarioActual(usuario)
+                    If Not UsuarioValido Then
+                        conexion.Close()
+                        Exit Function
+                    End If
                     NivelUsuarioActual(usuario)
                 End If
                 conexion.Close()
@@ -68,10 +72,12 @@ Public Class FormLogin
                     'Comprobar que el cliente existe en la db local, sino, insertarlo
                     If Not ExisteCliente(CStr(UsuarioActual.Cliente)) Then insertarCliente(UsuarioActual.Cliente)
                     insertarEmpleado(CInt(UsuarioActual.IdUsuario), UsuarioActual.Cliente)
-                    If ExisteEmpleado(UsuarioActual.IdUsuario) Then MsgBox("El Usuario " & UsuarioActual.Nombre & " ha sido añadido al sistema")
+                    If ExisteEmpleado(UsuarioActual.IdUsuario) Then
+                        MsgBox("El Usuario " & UsuarioActual.Nombre & " ha sido añadido al sistema")
 
-                    Dim Linea As String = "El Usuario " & UsuarioActual.Nombre & " ha sido añadido al sistema"
-                    My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbCrLf & Now() & "--> " & Linea, True)
+                        Dim Linea As String = "El Usuario " & UsuarioActual.Nombre & " ha sido añadido al sistema"
+                        My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbCrLf & Now() & "--> " & Linea, True)
+                    End If
                 End If
 
                 ' Mostramos el login en el log
@@ -81,6 +87,7 @@ Public Class FormLogin
                 Me.Close()
                 Me.Dispose()
             Else
+                conexion.Close()
                 MsgBox("Login Incorrecto")
             End If
 
@@ -108,10 +115,16 @@ Public Class FormLogin
             cmd = New SqlCommand(strQuery, sqlConnection)
             cmd.Parameters.AddWithValue("@usuario", Usuario)
             readerData = cmd.ExecuteReader()
-            readerData.Read()
+            If Not readerData.Read() Then
+                sqlConnection.Close()
+                UsuarioValido = False
+                MsgBox("No se han podido recuperar los datos del Usuario: " & Usuario)
+                Exit Sub
+            End If
 
             UsuarioActual.IdUsuario = CStr(readerData.Item("id_empleado"))
             UsuarioActual.Nombre = CStr(readerData.Item("nombre") & " " & readerData.Item("apellidos"))
+            sqlConnection.Close()
 
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Datos Usuario")
@@ -141,6 +154,7 @@ Public Class FormLogin
 
             UsuarioActual.Cliente = CInt(readerData.Item("ClienteId"))
             UsuarioActual.Nivel = CInt(readerData.Item("Nivel"))
+            sqlConnection.Close()
 
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Nivel")
@@ -160,6 +174,7 @@ Public Class FormLogin
         Dim ExisteUsuario As Integer
         cnn.Open()
         ExisteUsuario = CInt(cmdExiste.ExecuteScalar)
+        cnn.Close()
 
         If ExisteUsuario > 0 Then
             Return True
@@ -177,6 +192,7 @@ Public Class FormLogin
         Dim NumClientes As Integer
         cnn.Open()
         NumClientes = CInt(cmdExiste.ExecuteScalar)
+        cnn.Close()
 
         If NumClientes > 0 Then
             Return True

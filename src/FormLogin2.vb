@@ -17,7 +17,7 @@ Public Class FormLogin2
             Dim strRegistroInsercion As String = "INSERT INTO empleados (id_empleado, ClienteId) " & _
                                                     "VALUES (@idempleado, @clienteid);"
 
-            Dim cn As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using cn As New SqlConnection(My.Settings.CadenaConexionLocal)
 
             Dim cmd As New SqlCommand(strRegistroInsercion, cn)
 
@@ -29,6 +29,7 @@ Public Class FormLogin2
             MsgBox("El empleado ha sido añadido a la base de datos.")
 
             cn.Close()
+            End Using
 
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, Title:="Insertando empleado")
@@ -46,7 +47,7 @@ Public Class FormLogin2
             Dim strRegistroInsercion As String = "INSERT INTO clientes (id_cliente) " & _
                                                     "VALUES (@clienteid);"
 
-            Dim cn As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Using cn As New SqlConnection(My.Settings.CadenaConexionLocal)
 
             Dim cmd As New SqlCommand(strRegistroInsercion, cn)
 
@@ -56,6 +57,7 @@ Public Class FormLogin2
             cmd.ExecuteNonQuery()
 
             cn.Close()
+            End Using
 
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, Title:="Insertando cliente")
@@ -77,6 +79,7 @@ Public Class FormLogin2
         cn.Open()
 
         Dim intUsuarios As Integer = CInt(cmd.ExecuteScalar())
+        cn.Close()
 
         If intUsuarios > 0 Then
             Return True
@@ -99,6 +102,7 @@ Public Class FormLogin2
         cn.Open()
 
         Dim intUsuarios As Integer = CInt(cmd.ExecuteScalar())
+        cn.Close()
 
         If intUsuarios > 0 Then
             Return True
@@ -127,7 +131,7 @@ Public Class FormLogin2
             If VariablesGlobales.NivelUsuario(txtUsuario.Text, txtPass.Text) < 3 Then
                 MsgBox("No está autorizado para realizar ventas o pagos manuales.")
             Else
-                If Not IsNothing(objDataReader) Then
+                If Not IsNothing(objDataReader) AndAlso objDataReader.HasRows Then
                     Me.Close()
 
                     ' Only the first row of the reader is used.
@@ -158,6 +162,7 @@ Public Class FormLogin2
                     MsgBox("No se han podido recuperar los datos del Usuario: " & txtUsuario.Text)
                 End If
             End If
+            If Not IsNothing(objDataReader) Then objDataReader.Close()
 
         Else
             MsgBox("Error de login. Compruebe usuario o contraseña.")

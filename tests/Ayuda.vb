@@ -85,6 +85,14 @@ Public Module Ayuda
         Next
     End Sub
 
+    ''' <summary>
+    ''' Un usuario de la nube (contraseña igual al nombre) sin fila en empleados.
+    ''' </summary>
+    Public Sub UsuarioSinEmpleado(usuario As String, nivel As Integer)
+        Consultar(True, "DELETE FROM Usuarios WHERE NombreUsuario = @p0", usuario)
+        Consultar(True, "INSERT INTO Usuarios (NombreUsuario, Password, Nivel, ClienteId) VALUES (@p0, @p0, @p1, 1)", usuario, nivel)
+    End Sub
+
     Public Function Sesion(usuario As String) As List(Of String)
         Return Responder(Sub() Call New FormLogin().ComprobarUsuario(usuario, usuario))
     End Function

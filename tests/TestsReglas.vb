@@ -72,18 +72,22 @@ Public Class TestsReglas
 
     <Fact>
     Public Sub VentaManualPideNivel3YCompruebaLosCampos()
+        UsuarioSinEmpleado("jefe", 3)
         Dim tpv = AbrirTpv()
         Try
-            Dim textos = Responder(Sub() Disparar(tpv, "OnKeyDown", New KeyEventArgs(Keys.F5)), alAbrir:=Sub(f)
-                                                                                                     Dim login2 = DirectCast(f, FormLogin2)
-                                                                                                     login2.txtUsuario.Text = "cajero"
-                                                                                                     login2.txtPass.Text = "cajero"
-                                                                                                     login2.BeginInvoke(Sub()
-                                                                                                                            login2.cmdAceptar.PerformClick()
-                                                                                                                            login2.cmdCerrar.PerformClick()
-                                                                                                                        End Sub)
-                                                                                                 End Sub)
-            Assert.Equal({"No está autorizado para realizar ventas o pagos manuales."}, textos)
+            Dim usuario = "cajero"
+            Dim entrar = Function() Responder(Sub() Disparar(tpv, "OnKeyDown", New KeyEventArgs(Keys.F5)), alAbrir:=Sub(f)
+                                                                                                                 Dim login2 = DirectCast(f, FormLogin2)
+                                                                                                                 login2.txtUsuario.Text = usuario
+                                                                                                                 login2.txtPass.Text = usuario
+                                                                                                                 login2.BeginInvoke(Sub()
+                                                                                                                                        login2.cmdAceptar.PerformClick()
+                                                                                                                                        login2.cmdCerrar.PerformClick()
+                                                                                                                                    End Sub)
+                                                                                                             End Sub)
+            Assert.Equal({"No está autorizado para realizar ventas o pagos manuales."}, entrar())
+            usuario = "jefe"
+            Assert.Equal({"No se han podido recuperar los datos del Usuario: jefe"}, entrar())
             Dim manual As New FormVentaPagoManual
             manual.Show()
             Dim aceptar = Function() Responder(Sub() manual.cmdAceptar.PerformClick()).Single()

@@ -26,6 +26,13 @@ Public Class TestsTrabajos
     End Sub
 
     <Fact>
+    Public Sub LoginDeUsuarioSinEmpleadoSeRechaza()
+        UsuarioSinEmpleado("sinempleado", 1)
+        Assert.Equal({"No se han podido recuperar los datos del Usuario: sinempleado"}, Sesion("sinempleado"))
+        Assert.False(UsuarioValido)
+    End Sub
+
+    <Fact>
     Public Sub PantallaPrincipalMuestraBancaUnBotonPorMaquinaYLaHoraDelServidor()
         Dim tpv = AbrirTpv()
         Try
@@ -251,7 +258,11 @@ Public Class TestsTrabajos
         Assert.Equal({"No existen instancias instaladas de SQL Server."}, Responder(Sub() config.Show()))
         Assert.Equal(0, config.cboInstancias.Items.Count)
         Assert.StartsWith("Error al conectar: ", Responder(Sub() config.cmdConectar.PerformClick()).Single())
-        config.Close()
+        config.cboInstancias.Text = "127.0.0.1,1433"
+        config.cboBases.Text = "TPVMaquParaLocal"
+        config.txtUsuario.Text = "sa"
+        config.txtPass.Text = "ServidorSql"
+        Assert.StartsWith("Conexión correcta a", Responder(Sub() config.cmdGuardar.PerformClick()).Single())
     End Sub
 
     <Fact>
