@@ -16,6 +16,8 @@ Public Class FormListadoVentas
                 query = "SELECT SUM(importe) FROM ventas_caja WHERE (id_banca=@banca) AND Fecha = @hoy;"
             ElseIf tipo = "Filtrado" Then
                 query = "select  CAST(CONVERT(varchar, CAST(sum(importe) AS money), 1) AS varchar) + ' RD$' AS Monto from ventas_caja2 where fecha >= @desde AND fecha <= @hasta AND id_banca = @banca group by id_caja, fecha "
+            ElseIf tipo = "FiltradoCaja" Then
+                query = "SELECT SUM(importe) FROM ventas_caja WHERE (id_banca=@banca) AND id_caja = @caja AND Fecha >= @desde AND  Fecha <= @hasta"
             End If
 
             Dim CadenaConexion As New SqlConnection(My.Settings.CadenaConexionNube)
@@ -38,7 +40,9 @@ Public Class FormListadoVentas
                 cmd.Parameters.AddWithValue("@hasta", DateFechaFin.Value)
 
             ElseIf tipo = "FiltradoCaja" Then
-
+                cmd.Parameters.AddWithValue("@caja", CInt(cboDesde.Text))
+                cmd.Parameters.AddWithValue("@desde", DateFechaInicio.Value.AddDays(-1))
+                cmd.Parameters.AddWithValue("@hasta", DateFechaFin.Value)
             End If
 
 
@@ -103,9 +107,9 @@ Public Class FormListadoVentas
     Public Sub CajaActual()
         Dim Results As Integer = 0
         Dim cmd As New SqlDataAdapter
-        ' Rows are read through CadenaConexionLocal, while the total below comes from VentaTotal
-        ' through CadenaConexionNube.
-        Dim Cn As New SqlConnection(My.Settings.CadenaConexionLocal)
+        ' Rows are read through CadenaConexionNube, where ventas_caja is, as the total below comes
+        ' from VentaTotal.
+        Dim Cn As New SqlConnection(My.Settings.CadenaConexionNube)
         Dim consulta As New SqlCommand("SELECT Empleado, Fecha, Hora, Máquina, Nº, Monto, VentaPago, Confirmado FROM ventas_caja WHERE (id_banca=@banca) AND (id_caja=@caja)", Cn)
         consulta.Parameters.AddWithValue("@caja", My.Settings.NCaja.ToString())
         consulta.Parameters.AddWithValue("@banca", My.Settings.idBanca.ToString())
@@ -206,14 +210,14 @@ Public Class FormListadoVentas
         combo.DataSource = ds.Tables(0)
         combo.ValueMember = "id_caja"
         combo.DisplayMember = "id_caja"
-        ' With no rows returned, setting index 0 throws.
-        combo.SelectedIndex = 0
+        ' With no rows returned there is no index 0 to select.
+        If ds.Tables(0).Rows.Count > 0 Then combo.SelectedIndex = 0
     End Sub
 
     Private Sub RellenarComboCajas2(combo As ComboBox)
 
         Dim cn As New SqlConnection(My.Settings.CadenaConexionNube)
-        Dim query As String = "select id_caja, CAST(fechahora_apertura AS Date) as Fecha = @banca " & " order by id_caja desc"
+        Dim query As String = "select id_caja, CAST(fechahora_apertura AS Date) as Fecha from cajas where id_banca = @banca " & " order by id_caja desc"
         Dim da As New SqlDataAdapter(query, cn)
         da.SelectCommand.Parameters.AddWithValue("@banca", My.Settings.idBanca)
         Dim dt As New DataTable
@@ -223,7 +227,7 @@ Public Class FormListadoVentas
             combo.DataSource = dt
             combo.ValueMember = dt.Columns(0).ToString
             combo.DisplayMember = dt.Columns(0).ToString
-            combo.SelectedIndex = 0
+            If dt.Rows.Count > 0 Then combo.SelectedIndex = 0
             combo.BackColor = Color.White
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error llenando combo Cajas", _
@@ -293,6 +297,7 @@ Public Class FormListadoVentas
         consulta.Parameters.AddWithValue("@desde", DateFechaInicio.Value.AddDays(-1))
         consulta.Parameters.AddWithValue("@hasta", DateFechaFin.Value)
         consulta.Parameters.AddWithValue("@banca", My.Settings.idBanca.ToString())
+        consulta.Parameters.AddWithValue("@caja", CInt(cboDesde.Text))
         cmd.SelectCommand = consulta
         Dim dts As New DataTable
         Cn.Open()

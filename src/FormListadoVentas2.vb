@@ -161,8 +161,8 @@ Public Class FormListadoVentas2
             DataGridVentas2.AutoGenerateColumns = True
             DataGridVentas2.DataSource = dt
             DataGridVentas2.AutoGenerateColumns = False
-            DataGridVentas2.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight 'Alinear a la derecha
-            DataGridVentas2.Columns(4).DefaultCellStyle.Format = "##,##0.00"
+            DataGridVentas2.Columns(6).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight 'Alinear a la derecha
+            DataGridVentas2.Columns(6).DefaultCellStyle.Format = "##,##0.00"
         Catch ex As SqlException
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "Rellenando Ventas Grid")
         End Try
@@ -212,8 +212,9 @@ Public Class FormListadoVentas2
         ' Clicks on a header return a row or column index of -1, and those are ignored.
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         If DataGridVentas.Columns(e.ColumnIndex).Name = "colBotones" Then 'Si es la columna Boton, y si hay algún registro ventas_caja asociado
-            ' A DBNull register id turns into an empty string, so that row is skipped.
-            If DataGridVentas.Rows(e.RowIndex).Cells("CajaId").Value.ToString.Length > 0 Then
+            ' A DBNull register id, or the Nothing of the empty new row, turns into an empty string,
+            ' so that row is skipped.
+            If Convert.ToString(DataGridVentas.Rows(e.RowIndex).Cells("CajaId").Value).Length > 0 Then
                 'Debemos rellenar el datagrid2 ventas_caja
                 ConsultaVentasGrid(CInt(DataGridVentas.Rows(e.RowIndex).Cells("CajaId").Value))
                 ' Both grids share the same position and size, so only one is shown at a time.

@@ -9,11 +9,12 @@ Public Class FormRecaudacion
 
 
         Dim Consulta As String = ""
+        Dim MiConexion As New SqlConnection(My.Settings.CadenaConexionNube)
+        Dim MiComando As New SqlCommand()
         Try
             Consulta = "SELECT DiasSinRecaudar FROM StatusMaquinas WHERE  BancaId = @banca AND InstalacionId = @instalacion"
 
-            Dim MiConexion As New SqlConnection(My.Settings.CadenaConexionNube)
-            Dim MiComando As New SqlCommand(Consulta, MiConexion)
+            MiComando = New SqlCommand(Consulta, MiConexion)
             MiComando.CommandType = CommandType.Text
 
 
@@ -37,6 +38,8 @@ Public Class FormRecaudacion
         Catch ex As SqlException
             ' After the message, the function returns its default of 0.
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Calculando Total Cajas")
+            MiConexion.Close()
+            MiComando.Dispose()
         End Try
 
     End Function

@@ -3,11 +3,11 @@ Partial Public Class FormTPV
     Inherits System.Windows.Forms.Form
 
     Private Sub CerrarCaja()
+        Dim conn As New SqlConnection(My.Settings.CadenaConexionNube) 'creando una conexion en la azure
         Try
             ' Sync runs before the totals below are read, so the cloud close carries the latest
             ' local sales.
             Sincronizar()
-            Dim conn As New SqlConnection(My.Settings.CadenaConexionNube) 'creando una conexion en la azure
             Dim comando = New SqlCommand("ActualizarCaja2", conn)
 
             comando.CommandType = CommandType.StoredProcedure
@@ -29,6 +29,7 @@ Partial Public Class FormTPV
             comando.Dispose()
             InhabilitarTodasLasMaquinas()
         Catch ex As SqlException
+            conn.Close()
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Cerrando")
             MsgBox("No se ha podido cerrar caja")
             Return
@@ -66,7 +67,7 @@ Partial Public Class FormTPV
 
         Try
             Dim cnn As New SqlConnection(My.Settings.CadenaConexionNube)
-            Dim comando As New SqlCommand("SELECT * FROM cajas where (idBanca = @banca) and (estado_caja = 1);", cnn)
+            Dim comando As New SqlCommand("SELECT * FROM cajas where (id_banca = @banca) and (estado_caja = 1);", cnn)
 
             comando.Parameters.AddWithValue("@banca", My.Settings.idBanca)
 
@@ -74,7 +75,9 @@ Partial Public Class FormTPV
             cnn.Open()
             ' ExecuteScalar returns the first column of the first open row. With no open row it
             ' returns Nothing, and CInt(Nothing) is 0, the same value given on a SQL error.
-            Return CInt(comando.ExecuteScalar())
+            Dim numero As Integer = CInt(comando.ExecuteScalar())
+            cnn.Close()
+            Return numero
 
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Obteniendo Número de caja")
@@ -213,6 +216,7 @@ Partial Public Class FormTPV
 
         sqlConnection1.Open()
         Dim cajas As Integer = cmd.ExecuteScalar
+        sqlConnection1.Close()
 
         Select Case cajas
 
@@ -264,7 +268,7 @@ Partial Public Class FormTPV
         If My.Settings.CajaAbierta Then
             If MsgBox("¿Está seguro de cerrar caja?", MsgBoxStyle.OkCancel, "Cerrar Caja") = MsgBoxResult.Ok Then
                 CerrarCaja()
-                CajaCerrada = True
+                CajaCerrada = Not My.Settings.CajaAbierta
 
             End If
         Else
@@ -278,7 +282,7 @@ Partial Public Class FormTPV
                     AbrirCaja()
                 End If
 
-                CajaCerrada = False
+                CajaCerrada = Not My.Settings.CajaAbierta
 
             End If
 
@@ -371,6 +375,7 @@ Partial Public Class FormTPV
             conL.Close()
 
         Catch ex As SqlException
+            conL.Close()
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Pago")
         End Try
 
@@ -617,11 +622,12 @@ Partial Public Class FormTPV
             EscribirTextLog(eventoEscritura)
             InsertarError(eventoEscritura, IdMaquina)
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Guardando contadores de caja")
+            conexion.Close()
             Return False
         End Try
 
         conexion.Close()
-        Return False
+        Return True
     End Function
     Private Sub ConsultarTodosContadoresCajaLocal()
 

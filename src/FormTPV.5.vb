@@ -205,6 +205,7 @@ Partial Public Class FormTPV
         Dim espera As Int32
         If ClienteSocket2.Conectado = False Then
             EscribirTextLog("El cliente no esta conectado")
+            Exit Sub
         End If
 
         RespuestaServidor2 = ""
@@ -327,9 +328,10 @@ Partial Public Class FormTPV
                 Await Task.Delay(1000)
                 Dim fechaHora As String =
                 GetFechaServidorAzure()
-                ' "-1" marks a failed server read. In that case the label keeps its last value.
+                ' "-1" marks a failed server read. In that case the label keeps its last value. The
+                ' label is written on the form's thread.
                 If fechaHora <> "-1" Then
-                    lblHoraFechaS.Text = GetFechaServidorAzure()
+                    Me.Invoke(Sub() lblHoraFechaS.Text = fechaHora)
                 End If
             End While
         End Function, TaskCreationOptions.LongRunning)

@@ -64,10 +64,29 @@ Public Class TestsReglas
             Dim textos = Responder(Sub() tpv.cmdCaja.PerformClick())
             Assert.Equal({"¿Está seguro de abrir caja?", "No se puede abrir caja, ya hay una caja abierta en esta banca."}, textos)
             Assert.False(MySettings.Default.CajaAbierta)
+            Assert.True(CajaCerrada)
         Finally
             Consultar(True, "UPDATE cajas SET estado_caja = 0 WHERE estado_caja = 1")
             CerrarTpv()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ListadoDeVentasAbreSinCajasRecientesYMuestraLasVentasDeUnaCaja()
+        MySettings.Default.idBanca = "2"
+        Dim listado As New FormListadoVentas
+        listado.Show()
+        Assert.NotNull(listado.cboHasta.DataSource)
+        listado.Close()
+        MySettings.Default.idBanca = "1"
+        listado = New FormListadoVentas
+        listado.Show()
+        listado.DateFechaInicio.Value = Today.AddDays(-9)
+        listado.cboDesde.Text = "2"
+        listado.RellenarVentasGrid2()
+        Assert.Equal(2, listado.DataGridVentas.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        Assert.Equal("600.00 RD$", listado.txtTotal.Text)
+        listado.Close()
     End Sub
 
     <Fact>

@@ -173,6 +173,8 @@ Public Class TestsTrabajos
             reportes.cmdVolverCajas.PerformClick()
             Assert.True(reportes.DataGridVentas.Visible)
         Next
+        Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, reportes.DataGridVentas.NewRowIndex))
+        Assert.True(reportes.DataGridVentas.Visible)
         reportes.Close()
     End Sub
 
