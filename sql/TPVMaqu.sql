@@ -133,6 +133,10 @@ UPDATE cajas SET fechahora_cierre = @fechahora_cierre, total_venta = @total_vent
     cerrada_por = @cerrada_por, link_resumen = @link_resumen, TotalVentas = @total_ventas, TotalPagos = @total_pagos
 WHERE id_caja = @id_caja;
 GO
+CREATE PROCEDURE TotalVentas @caja int, @banca int
+AS
+SELECT SUM(importe) FROM ventas WHERE id_caja = @caja;
+GO
 CREATE PROCEDURE uspCajasPotOGoldTPV @FechaDesde date, @FechaHasta date, @BancaId int,
     @CajaIdDesde int = NULL, @CajaIdHasta int = NULL
 AS

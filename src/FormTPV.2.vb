@@ -81,13 +81,12 @@ Partial Public Class FormTPV
                     ActualizandoContadores = False
                     entrada = False
                 End If
-                ' The pause sits inside the Try, so a pass that throws starts the next pass
-                ' without the 3-second wait.
-                Threading.Thread.Sleep(3000)
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
 
             End Try
+            ' The pause sits after the Try, so a pass that throws also waits 3 seconds.
+            Threading.Thread.Sleep(3000)
 
         Loop
 
@@ -154,7 +153,7 @@ Partial Public Class FormTPV
                     FlagConRed = False
                     ' This greys out every machine and clears their prizes once, when the network
                     ' is lost.
-                    InhabilitarTodasLasMaquinas()
+                    Me.Invoke(Sub() InhabilitarTodasLasMaquinas())
                 End If
             End If
 
@@ -176,13 +175,16 @@ Partial Public Class FormTPV
                                   Do
                                       If boolRelojServerEnMarcha = False Then Exit Function
                                       Dim fecha As String = VariablesGlobales.GetFechaServidorAzure()
-                                      Dim date1 As Date = CDate(fecha)
-                                      ' The same four-hour offset is applied in FormTPV_Load, so a
-                                      ' server time of 14:00 shows as 10:00. Keep both places in
-                                      ' step.
-                                      date1 = date1.AddHours(-4)
-                                      ' The label is written on the form's thread.
-                                      Me.Invoke(Sub() lblHoraFechaS.Text = date1.ToString)
+                                      ' "-1" marks a failed server read; the label keeps its last value.
+                                      If fecha <> "-1" Then
+                                          Dim date1 As Date = CDate(fecha)
+                                          ' The same four-hour offset is applied in FormTPV_Load, so a
+                                          ' server time of 14:00 shows as 10:00. Keep both places in
+                                          ' step.
+                                          date1 = date1.AddHours(-4)
+                                          ' The label is written on the form's thread.
+                                          Me.Invoke(Sub() lblHoraFechaS.Text = date1.ToString)
+                                      End If
 
 
                                       Threading.Thread.Sleep(3000)
@@ -270,8 +272,8 @@ Partial Public Class FormTPV
         ' only to whole seconds.
         lblHoraFechaS.Text = CDate(GetFechaServidorAzure).AddHours(-4).ToString
         HoraApertura = CDate(lblHoraFechaS.Text)
-        ' This lets the worker threads started below write to controls directly without raising
-        ' InvalidOperationException. It must stay ahead of the Lanzar calls.
+        ' The worker threads started below change controls only through Me.Invoke; this check
+        ' stays off as in the other forms.
         Control.CheckForIllegalCrossThreadCalls = False
         Me.KeyPreview = True
         RichTextLog.Visible = False
@@ -462,11 +464,15 @@ Partial Public Class FormTPV
         Dim connection As New SqlConnection(My.Settings.CadenaConexionNube)
         Dim command As New SqlCommand(sql, connection)
         command.Parameters.Add(New SqlParameter("@id_caja", My.Settings.NCaja))
-        connection.Open()
-        ' With no row for this register, ExecuteScalar returns Nothing, CInt gives 0, and the
-        ' register counts as closed. Connection errors are not caught here and reach the caller.
-        Dim estado As Integer = CInt(command.ExecuteScalar)
-        connection.Close()
+        Dim estado As Integer
+        Try
+            connection.Open()
+            ' With no row for this register, ExecuteScalar returns Nothing, CInt gives 0, and the
+            ' register counts as closed. Connection errors are not caught here and reach the caller.
+            estado = CInt(command.ExecuteScalar)
+        Finally
+            connection.Close()
+        End Try
         If estado = 0 Then
             Return True
         Else
@@ -480,9 +486,13 @@ Partial Public Class FormTPV
         Dim command As New SqlCommand(sql, connection)
         command.Parameters.Add(New SqlParameter("@id_caja", idcaja))
         command.Parameters.Add(New SqlParameter("@id_venta", idventa))
-        connection.Open()
-        Dim resultado As Integer = CInt(command.ExecuteScalar)
-        connection.Close()
+        Dim resultado As Integer
+        Try
+            connection.Open()
+            resultado = CInt(command.ExecuteScalar)
+        Finally
+            connection.Close()
+        End Try
         ' Duplicate rows also count as existing.
         If resultado > 0 Then
             Return True
@@ -506,11 +516,11 @@ Partial Public Class FormTPV
                     CopiarVentasSinConfirmar()
 
                     ' If the copy throws, this update is skipped. Any exception from either call
-                    ' is logged as a lost internet connection.
+                    ' is logged with its message.
                     ActualizarVentasPagos()
 
                 Catch ex As Exception
-                    mensaje = " No hay conexión a internet sincronizando ventas"
+                    mensaje = " Error sincronizando ventas: " & ex.Message
                     My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbCrLf & Now & "--> " & mensaje, True)
 
                 End Try
@@ -526,7 +536,9 @@ Partial Public Class FormTPV
 
         conection.Open()
         Dim command = New SqlClient.SqlCommand("SELECT COUNT(*) FROM ventas WHERE confirmado='0'", conection)
-        Return Convert.ToInt32(command.ExecuteScalar)
+        Dim resultado As Integer = Convert.ToInt32(command.ExecuteScalar)
+        conection.Close()
+        Return resultado
 
     End Function
 

@@ -15,6 +15,7 @@ Partial Public Class FormTPV
             Dim resultado As Int64 = Convert.ToInt32(ConsultaLocal.ExecuteScalar())
             If resultado = 0 Then
                 'Si no hay ventas nuevas, salimos de aquí
+                CadenaConexionLocal.Close()
                 Exit Sub
             End If
 
@@ -77,6 +78,7 @@ Partial Public Class FormTPV
             cn.Close()
         Catch ex As Exception
             ' Catches any Exception, not only SqlException.
+            cn.Close()
             MsgBox("Error al recorrer registros de caja: " & ex.Message)
         End Try
     End Sub
@@ -96,6 +98,7 @@ Partial Public Class FormTPV
         Catch ex As Exception
             MsgBox("Error al contar registros de caja")
         End Try
+        cn.Close()
     End Sub
     Private Sub ContarRegistrosCajaNube()
 
@@ -113,12 +116,13 @@ Partial Public Class FormTPV
         Catch ex As Exception
             MsgBox("Error al contar registros de caja en la nube")
         End Try
+        cn.Close()
     End Sub
 
     Private Sub CopiaVentaNube(ByVal idcaja As Integer, ByVal idventa As Integer, ByVal idinstalacion As Integer, ByVal empleado As Integer, ByVal importe As Integer, ByVal hora As TimeSpan, ByVal fecha As Date, ventapago As String)
+        Dim CadenaConexionNube As New SqlConnection(My.Settings.CadenaConexionNube)
         Try
             Dim SQLInsert As String = "INSERT INTO ventas(id_caja, NVenta, id_instalacion, id_empleado, importe, hora, fecha, ventapago, confirmado) VALUES( @id_caja, @NVenta, @instalacion, @empleado, @importe, @hora, @fecha, @ventapago, @confirmado)"
-            Dim CadenaConexionNube As New SqlConnection(My.Settings.CadenaConexionNube)
             Dim copiar As New SqlCommand(SQLInsert, CadenaConexionNube)
 
             copiar.CommandType = CommandType.Text
@@ -140,6 +144,7 @@ Partial Public Class FormTPV
             CadenaConexionNube.Close()
 
         Catch ex As SqlException
+            CadenaConexionNube.Close()
             MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical, "Copiando Venta a la Nube")
         End Try
 
@@ -150,8 +155,8 @@ Partial Public Class FormTPV
 
     Private Sub ActualizarVentasPagos()
 
-        ' This method has no Try, so an SqlException from Open or ExecuteNonQuery reaches the
-        ' caller. The local total is read first, and TotalVentasLocal gives 0 if it fails.
+        ' An SqlException from Open or ExecuteNonQuery reaches the caller once the connection is
+        ' closed. The local total is read first, and if TotalVentasLocal fails nothing is written.
         Dim totalVentas As Integer = TotalVentasLocal()
         'Actualiza las ventasPagos en la nube
 
@@ -164,9 +169,12 @@ Partial Public Class FormTPV
         AlterTable.Parameters.AddWithValue("@total", totalVentas)
         AlterTable.Parameters.AddWithValue("@caja", My.Settings.NCaja.ToString)
 
-        CadenaConexionNube.Open()
-        AlterTable.ExecuteNonQuery()
-        CadenaConexionNube.Close()
+        Try
+            CadenaConexionNube.Open()
+            AlterTable.ExecuteNonQuery()
+        Finally
+            CadenaConexionNube.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -356,7 +364,7 @@ Partial Public Class FormTPV
 
             ' ExecuteScalar is called twice, so the procedure runs twice, and a DBNull result
             ' becomes 0. On SqlException a fixed line is appended to log.txt in the current
-            ' directory and 0 is returned, so a failure looks like a zero total.
+            ' directory and the exception reaches the caller, so a failure is not a zero total.
             If IsDBNull(sqlTotales.ExecuteScalar) Then
                 resultado = 0
             Else
@@ -368,6 +376,7 @@ Partial Public Class FormTPV
 
         Catch ex As SqlException
             My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbNewLine & Now() & "--> Calculando Total Ventas Local", True)
+            Throw
         End Try
 
         Return resultado
@@ -375,7 +384,7 @@ Partial Public Class FormTPV
     Private Function TotalVentasNube() As Integer
         Dim resultado As Integer
         Try
-            Dim sqlconexion As New SqlConnection(My.Settings.CadenaConexionLocal)
+            Dim sqlconexion As New SqlConnection(My.Settings.CadenaConexionNube)
             Dim sqlTotales As New SqlCommand("TotalVentas", sqlconexion)
             sqlTotales.CommandType = CommandType.StoredProcedure
             sqlTotales.Parameters.AddWithValue("@caja", My.Settings.NCaja)
@@ -452,8 +461,8 @@ Partial Public Class FormTPV
         'Ponemos la fecha de hoy en el formulario
         lblFecha.Text = Now.ToShortDateString
 
-        ' "hh" is the 12-hour clock with no AM/PM, so 15:30 shows as 03:30.
-        lblHora.Text = DateTime.Now.ToString("hh:mm")
+        ' The same long time the clock thread writes every second.
+        lblHora.Text = DateTime.Now.ToLongTimeString
 
         'Obtenemos el total de máquinas instaladas en la banca
         Dim NMaquinas As Integer = TotalMaquinas()

@@ -70,6 +70,12 @@ Public Class TestsTrabajos
             DarPremio(5, 3)
             Assert.True(Esperar(Function() Maquinas(5).PremioPendiente))
             Assert.Equal(3, Maquinas(5).premio)
+            ' Una máquina con datos malos hace fallar cada pasada, que aun así espera sus 3 segundos.
+            Maquinas(6).ip = Nothing
+            Dim pasadas = Function() tpv.rtLog.Text.Split({"Chequeando maquina: 1"}, StringSplitOptions.None).Length
+            Dim antes As Integer = pasadas()
+            DelayMs(4000)
+            Assert.InRange(pasadas() - antes, 1, 2)
         Finally
             Maquina(5, "bsp")
             CerrarTpv()
@@ -231,6 +237,15 @@ Public Class TestsTrabajos
         Try
             Consultar(False, "INSERT INTO ventas (id_caja, NVenta, id_instalacion, id_empleado, importe, hora, fecha, ventapago, confirmado) VALUES (@p0, 1, 201, 8, 1500, '10:00:00', @p1, 'venta', 0)", MySettings.Default.NCaja, Today)
             tpv.cmdSync.PerformClick()
+            Assert.Equal("1,500.00 RD$", tpv.txtTotal.Text)
+            ' Sin base local el total no se lee: el fallo llega a quien lo pide y no se muestra un cero.
+            Dim cadena As String = MySettings.Default.CadenaConexionLocal
+            MySettings.Default.CadenaConexionLocal = cadena.Replace(",1433;", ",1;")
+            Try
+                Assert.Throws(Of Data.SqlClient.SqlException)(Sub() tpv.cmdSync.PerformClick())
+            Finally
+                MySettings.Default.CadenaConexionLocal = cadena
+            End Try
             Assert.Equal("1,500.00 RD$", tpv.txtTotal.Text)
             Responder(Sub() tpv.cmdUsuario.PerformClick(), alAbrir:=Sub(f)
                                                                         Dim login = DirectCast(f, FormLogin)
