@@ -278,6 +278,8 @@ Partial Public Class FormTPV
             While (True)
 
                 Await Task.Delay(10000)
+                ' A failed cloud read (e.g. a short outage) skips this pass only, not the loop.
+                Try
                 If My.Settings.CajaAbierta Then
                     If CerraronCajaNube() Then
 
@@ -293,6 +295,8 @@ Partial Public Class FormTPV
                     End If
 
                 End If
+                Catch ex As SqlClient.SqlException
+                End Try
             End While
         End Function, TaskCreationOptions.LongRunning)
     End Sub

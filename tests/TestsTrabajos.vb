@@ -231,6 +231,11 @@ Public Class TestsTrabajos
     Public Sub CajaCerradaEnLaNubeSeCierraEnLocalConSuMensaje()
         Dim tpv = AbrirTpv(True)
         Try
+            ' Una pasada sin nube (corte breve) no para la comprobación.
+            Dim cadena As String = MySettings.Default.CadenaConexionNube
+            MySettings.Default.CadenaConexionNube = cadena.Replace(",1433;", ",1;")
+            DelayMs(12000)
+            MySettings.Default.CadenaConexionNube = cadena
             Consultar(True, "UPDATE cajas SET estado_caja = 0 WHERE id_caja = @p0", MySettings.Default.NCaja)
             Dim textos = Responder(Sub() Esperar(Function() Not MySettings.Default.CajaAbierta AndAlso tpv.lblNCaja.Text = "Caja Cerrada", 25))
             Assert.False(MySettings.Default.CajaAbierta)
