@@ -63,8 +63,8 @@ Public Class FormContadores
             txtContadorSalida.Text = "Error"
         End If
 
-        txtContadorEntrada.Enabled = True
-        txtContadorSalida.Enabled = True
+        txtContadorEntrada.Enabled = UsuarioActual.Nivel > 2
+        txtContadorSalida.Enabled = UsuarioActual.Nivel > 2
 
 
     End Sub
@@ -82,7 +82,7 @@ Public Class FormContadores
 
         Try
 
-            ' The button comes back only when no exception is raised.
+            ' The button comes back when the save ends, also after an exception.
             cmdGuardar.Enabled = False
 
             Dim Slot As New Slot
@@ -109,6 +109,7 @@ Public Class FormContadores
 
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Guardando Contadores.")
+            cmdGuardar.Enabled = True
         End Try
 
     End Sub

@@ -81,26 +81,27 @@ Public Class FormMonitorSerie
     End Sub
 
     ''' <summary>
-    ''' DataReceived fires off the interface thread, so controls are updated through Invoke, which
-    ''' waits until mostar returns.
+    ''' DataReceived fires off the interface thread, so controls are updated through BeginInvoke,
+    ''' which does not wait for mostar, so closing the port on the interface thread cannot block.
     ''' </summary>
     Private Sub sp3_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim mensaje As String = SerialPort1.ReadExisting
         Dim otroHilo = New delegado(AddressOf mostar)  'objeto delegado
-        Me.Invoke(otroHilo, mensaje)  'me lo ejecuta en el hilo de la interfaz
+        If Me.IsHandleCreated Then Me.BeginInvoke(otroHilo, mensaje)  'me lo ejecuta en el hilo de la interfaz
 
     End Sub
 
     ''' <summary>
-    ''' Runs on the interface thread. Chunks pile up in RichTextBox1 until the text ends in "@". A
-    ''' reply is parsed only if it starts with "@-", with fields split on "-": 1 IP, 2 mask, 3
-    ''' gateway, 4 DNS1, 5 DNS2, 6 host, 7 DHCP flag, 8 module id, 9 inputs, 10 outputs.
+    ''' Runs on the interface thread. Chunks pile up in RichTextBox1 until the text, beyond its
+    ''' first character, ends in "@". A reply is parsed only if it starts with "@-", with fields
+    ''' split on "-": 1 IP, 2 mask, 3 gateway, 4 DNS1, 5 DNS2, 6 host, 7 DHCP flag, 8 module id,
+    ''' 9 inputs, 10 outputs.
     ''' </summary>
     Sub mostar(ByVal data As String)
         RichTextBox1.Text += data
         RichTextBox1.ScrollToCaret()
         Try
-            If RichTextBox1.Text.Substring(RichTextBox1.Text.Length - 1) = "@" Then
+            If RichTextBox1.Text.Length > 1 AndAlso RichTextBox1.Text.Substring(RichTextBox1.Text.Length - 1) = "@" Then
                 Dim arg() = Split(RichTextBox1.Text, "-")
                 If arg(0) = "@" Then
                     ' Setting txtIp fires txtIp_TextChanged, which clears RichTextBox1; arg
@@ -196,6 +197,7 @@ Public Class FormMonitorSerie
         pinfo.Arguments = "/c ""ping " + (direccion.ToString & """")
         pProcess.StartInfo = pinfo
         pProcess.Start()
+        pProcess.Dispose()
 
 
     End Sub

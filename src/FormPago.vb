@@ -103,6 +103,7 @@ Public Class FormPago
 
         Catch ex As Exception
             If Not Me.IsDisposed Then Me.Invoke(Sub() MsgBox("Error Leyendo Pago, inténtelo mas tarde."))
+            If Not Me.IsDisposed Then Me.Invoke(Sub() Me.cmdLeerPago.Enabled = True)
         Finally
 
         End Try
@@ -121,9 +122,9 @@ Public Class FormPago
     Private Function InsertarPago() As Boolean
         'inserta el ingreso del pago en la tabla de ventas para que salga en la hoja de caja
         Dim PagoRealizado As Boolean = False
+        Dim cnndestino As New SqlConnection(My.Settings.CadenaConexionLocal)
 
         Try
-            Dim cnndestino As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim cmdInsertarVentas As New SqlCommand("InsertarVentas", cnndestino)
             cmdInsertarVentas.CommandType = CommandType.StoredProcedure
             cmdInsertarVentas.Parameters.AddWithValue("@id_caja", My.Settings.NCaja.ToString)
@@ -152,6 +153,7 @@ Public Class FormPago
 
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "InsertarPago")
+            cnndestino.Close()
             Return False
 
         End Try

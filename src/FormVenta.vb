@@ -194,12 +194,14 @@ Public Class FormVenta
         ' MontoTotal has no declared type, so TryParse stores an Integer in it. Text that is not a
         ' number stops the sale here.
         If Int32.TryParse(txtcrd.Text, MontoTotal) = False Then
+            TimerProgresCreditos.Stop()
             MsgBox("el valor de los créditos no es valido")
             Exit Sub
         End If
 
         ' The cap applies to the amount in currency units, not to credits.
         If MontoTotal > 1000 Then
+            TimerProgresCreditos.Stop()
             MsgBox("No se permite acreditar mas de 1000 " & VariablesGlobales.TipoMoneda)
             Exit Sub
         End If
@@ -249,7 +251,8 @@ Public Class FormVenta
 
         ' When the meter could not be read, no credits are sent and no sale is recorded. Only the
         ' log gets the message.
-        If Intentos = 5 Or CentradaAnterior = -1 Then
+        If CentradaAnterior < 0 Then
+            TimerProgresCreditos.Stop()
             Mensaje = "No se ha podido leer el contador de entrada"
 
             Debug.Print(Mensaje)
@@ -375,7 +378,7 @@ Public Class FormVenta
 
                     Loop
 
-                    If IntentosActual = 5 Then
+                    If CentradaActual < 1 Then
                         Mensaje = "No se ha podido leer el contador de entrada después de acreditar"
                         Debug.Print(Mensaje)
                         My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbCrLf & Now & "--> " & Mensaje, True)
@@ -508,9 +511,9 @@ Public Class FormVenta
     ''' </summary>
     Private Function InsertVentaLocal(ventapago As String, confirmado As Boolean, importe As Integer) As Integer
         Dim resultado As Integer = 0
+        Dim cn As New SqlConnection(My.Settings.CadenaConexionLocal)
 
         Try
-            Dim cn As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim sqlcmd As New SqlCommand("InsertarVentas", cn)
             Dim CajaStr As String = My.Settings.NCaja.ToString
             Dim CajaSplit() As String
@@ -542,6 +545,7 @@ Public Class FormVenta
         Catch ex As SqlException
             MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Venta")
             resultado = 0
+            cn.Close()
         End Try
 
         Return resultado

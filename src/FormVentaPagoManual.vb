@@ -179,15 +179,15 @@ Public Class FormVentaPagoManual
             'Lo primero es insertarlo en la tabla ventas
 
             Try
-                ' Both insert helpers catch their own SqlException and still return True. So the
-                ' central insert, the totals refresh and the closing of the form run even when the
-                ' local insert failed. This Catch only sees SQL errors raised outside those
+                ' Both insert helpers show their own SqlException and return False. A failed local
+                ' insert stops here, before the central one; a failed central insert only skips
+                ' the success message. This Catch only sees SQL errors raised outside those
                 ' helpers.
-                InsertarVentaPago(CInt(cboNCaja.SelectedValue), CInt(ventapago(0)), CInt(txtMonto.Text), Maquinas(cboNMaquina.Text).Instalacion, cboVentaPago.SelectedIndex, fechahastacoma, hora)
+                If Not InsertarVentaPago(CInt(cboNCaja.SelectedValue), CInt(ventapago(0)), CInt(txtMonto.Text), Maquinas(cboNMaquina.Text).Instalacion, cboVentaPago.SelectedIndex, fechahastacoma, hora) Then Exit Sub
                 'Ahora lo insertamos en la tabla ventas_manuales
-                InsertarVentaPagoManual(CInt(cboNCaja.SelectedValue), CInt(ventapago(0)), Maquinas(cboNMaquina.Text).Instalacion, CInt(txtMonto.Text), DateTime.Now.ToString("yyyy-MM-dd"), hora, cboVentaPago.SelectedIndex)
+                Dim manual As Boolean = InsertarVentaPagoManual(CInt(cboNCaja.SelectedValue), CInt(ventapago(0)), Maquinas(cboNMaquina.Text).Instalacion, CInt(txtMonto.Text), fechahastacoma, hora, cboVentaPago.SelectedIndex)
                 VariablesGlobales.CambioDatos = True
-                MsgBox("El registro se ha insertado correctamente")
+                If manual Then MsgBox("El registro se ha insertado correctamente")
                 FormularioTpv.CambiarTotal()
                 FormularioTpv.Sincronizar()
                 Me.Close()
@@ -201,10 +201,10 @@ Public Class FormVentaPagoManual
     End Sub
     Private Function InsertarVentaPago(ByVal idcaja As Integer, ByVal empleado As Integer, ByVal importe As Integer, ByVal instalacion As Integer, ByVal ventapago As Integer, ByVal fecha As String, ByVal hora As String) As Boolean
         Dim resultado As Boolean = False
+        Dim conexionlocal As New SqlConnection(My.Settings.CadenaConexionLocal)
 
         Try
 
-            Dim conexionlocal As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim insertarlocal = New SqlCommand("InsertarVentas", conexionlocal)
             insertarlocal.CommandType = Data.CommandType.StoredProcedure
             insertarlocal.Parameters.AddWithValue("@id_caja", idcaja)
@@ -229,6 +229,8 @@ Public Class FormVentaPagoManual
             conexionlocal.Close()
         Catch exception As SqlException
             MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "InsertarPago")
+            conexionlocal.Close()
+            Return False
         End Try
         resultado = True
         Return resultado
@@ -240,9 +242,9 @@ Public Class FormVentaPagoManual
     Private Function InsertarVentaPagoManual(ByVal id_caja As Integer, ByVal id_empleado As Integer, ByVal id_instalacion As Integer, ByVal importe As Integer, ByVal fecha As String, ByVal hora As String, ByVal ventapago As Integer) As Boolean
 
         Dim resultado As Boolean = False
+        Dim conexionremota As New SqlConnection(My.Settings.CadenaConexionNube)
         Try
 
-            Dim conexionremota As New SqlConnection(My.Settings.CadenaConexionNube)
             Dim insertarremoto = New SqlCommand("INSERT INTO VentasManuales (id_caja, id_empleado, id_instalacion, importe, fecha, hora) VALUES (@id_caja, @id_empleado, @id_instalacion, @importe, @fecha, @hora)", conexionremota)
             insertarremoto.CommandType = Data.CommandType.Text
             insertarremoto.Parameters.AddWithValue("@id_caja", id_caja)
@@ -261,6 +263,8 @@ Public Class FormVentaPagoManual
             conexionremota.Close()
         Catch exception As SqlException
             MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "Insertando pago manual")
+            conexionremota.Close()
+            Return False
         End Try
         resultado = True
         Return resultado

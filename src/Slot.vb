@@ -50,12 +50,14 @@ Public Class Slot
         Dim received As String = String.Empty
 
         ' Spins with no sleep until the running command finishes. Every return path below clears
-        ' Busy.
-        While (_busy)
+        ' Busy. The lock makes the check and the set one step for calls from several threads.
+        SyncLock Me
+            While (_busy)
 
-        End While
+            End While
 
-        _busy = True
+            _busy = True
+        End SyncLock
 
         Try
             tcpClient.ExclusiveAddressUse = True
@@ -69,9 +71,12 @@ Public Class Slot
                 Return Nothing
             End If
 
-        Catch ex As SocketException
+        Catch ex As Exception
+            ' A refused or failed connection faults the connect task, so Wait throws.
             Debug.WriteLine("Exception comunicando con Maquina " & _ip)
-
+            tcpClient.Close()
+            _busy = False
+            Return Nothing
         End Try
 
         Try
@@ -100,9 +105,9 @@ Public Class Slot
             Debug.Print("Error en network stream")
             _busy = False
         Finally
+            tcpClient.Close()
             _busy = False
         End Try
-        tcpClient.Close()
         tcpClient = Nothing
         _busy = False
         Return received
@@ -140,15 +145,14 @@ Public Class Slot
 
         response = SendCommand(comando, 3000, 3000, True)
 
-        ' When parsing fails, TryParse sets Millas to 0, so a missing or unreadable reply returns
-        ' 0, not -1.
+        ' A missing or unreadable reply returns -1.
         If Integer.TryParse(response, Millas) Then
             Return Millas
         Else
             Debug.WriteLine("Error reading mill, the request is not valid: " & response)
         End If
 
-        Return Millas
+        Return -1
 
     End Function
 
@@ -221,11 +225,12 @@ Public Class Slot
         ' Sends the same "ls" command as reading the partial out counter, but with 1000 ms
         ' timeouts.
         received = SendCommand("ls", 1000, 1000, withVbCrlf)
-        ' As in GetMill, a failed parse leaves value at 0.
+        ' As in GetMill, a failed parse returns -1.
         Dim valor As Boolean = Integer.TryParse(received, value)
 
         If (Not valor) Then
             Debug.WriteLine("Error reading ls, the request is not valid: " & received)
+            Return -1
         End If
         Return value
 
@@ -242,6 +247,7 @@ Public Class Slot
 
         If (Not valor) Then
             Debug.WriteLine("crediting error : " & received)
+            Return -1
         End If
         Return value
 
@@ -257,6 +263,7 @@ Public Class Slot
 
         If (Not valor) Then
             Debug.WriteLine("Error reading ls, the request is not valid: " & received)
+            Return -1
         End If
         Return value
 

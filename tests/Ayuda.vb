@@ -70,6 +70,32 @@ Public Module Ayuda
         Return CInt(s.SendCommand(orden))
     End Function
 
+    ''' <summary>
+    ''' Máquina en un puerto libre que pasa las órdenes a la de la posición indicada, pero cierra sin
+    ''' contestar las primeras órdenes que no son el sondeo "ls", y otras tantas tras cada "cr".
+    ''' </summary>
+    Public Function MaquinaLenta(posicion As Integer, fallos As Integer) As Net.Sockets.TcpListener
+        Dim escucha As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Dim pendientes As Integer = fallos
+        escucha.Start()
+        Threading.Tasks.Task.Run(Sub()
+                                     Do
+                                         Using cliente = escucha.AcceptTcpClient()
+                                             Dim bytes(255) As Byte
+                                             Dim orden As String = Text.Encoding.ASCII.GetString(bytes, 0, cliente.GetStream().Read(bytes, 0, bytes.Length)).Trim()
+                                             If orden = "ls" OrElse pendientes = 0 Then
+                                                 Dim respuesta = Text.Encoding.ASCII.GetBytes(New Slot With {.IP = "127.0.0.1", .Port = 9000 + posicion}.SendCommand(orden))
+                                                 cliente.GetStream().Write(respuesta, 0, respuesta.Length)
+                                                 If orden.StartsWith("cr") Then pendientes = fallos
+                                             Else
+                                                 pendientes -= 1
+                                             End If
+                                         End Using
+                                     Loop
+                                 End Sub)
+        Return escucha
+    End Function
+
     Public Sub DarPremio(posicion As Integer, creditos As Integer)
         IO.File.AppendAllText(Environment.GetEnvironmentVariable("PREMIOS"), "premio " & posicion & " " & creditos & vbLf)
     End Sub

@@ -96,6 +96,25 @@ Public Class TestsReglas
             Assert.Equal("El monto no es válido.", aceptar())
             manual.txtMonto.Text = "120"
             Assert.Equal("No se ha seleccionado si es venta o pago.", aceptar())
+            ' Con la base local o la central sin conectar no se da el registro por insertado, y sin
+            ' la local tampoco se inserta en la central.
+            manual.cboVentaPago.SelectedIndex = 0
+            manual.Text = "8-María Gómez"
+            Dim caja As Integer = manual.cboNCaja.SelectedValue
+            Dim local As String = MySettings.Default.CadenaConexionLocal
+            Dim nube As String = MySettings.Default.CadenaConexionNube
+            Try
+                MySettings.Default.CadenaConexionLocal = local.Replace(",1433", ",9099")
+                Assert.DoesNotContain("El registro se ha insertado correctamente", Responder(Sub() manual.cmdAceptar.PerformClick()))
+                MySettings.Default.CadenaConexionLocal = local
+                Assert.Equal(0, CInt(Consultar(True, "SELECT COUNT(*) FROM VentasManuales WHERE id_caja = @p0 AND importe = 120", caja)))
+                MySettings.Default.CadenaConexionNube = nube.Replace(",1433", ",9099")
+                Assert.DoesNotContain("El registro se ha insertado correctamente", Responder(Sub() manual.cmdAceptar.PerformClick()))
+            Finally
+                MySettings.Default.CadenaConexionLocal = local
+                MySettings.Default.CadenaConexionNube = nube
+                Consultar(False, "DELETE FROM ventas WHERE id_caja = @p0 AND importe = 120 AND confirmado = 0", caja)
+            End Try
             manual.Close()
         Finally
             CerrarTpv()
@@ -106,12 +125,27 @@ Public Class TestsReglas
     Public Sub CajeroLeeContadoresPeroNoLosPuedeGuardar()
         Sesion("cajero")
         MaquinaActual.Posicion = 2
+        ' Una máquina que rechaza la conexión da error, y la misma conexión sigue sirviendo después.
+        Dim conexion As New Slot With {.IP = "127.0.0.1", .Port = 9099}
+        Assert.Equal(-1, conexion.GetMill(Slot.Mill.TotalIn))
+        conexion.Port = 9002
+        Assert.True(Threading.Tasks.Task.Run(Function() conexion.GetMill(Slot.Mill.TotalIn)).Wait(5000))
         Dim contadores As New FormContadores
         contadores.Show()
         Assert.True(Esperar(Function() contadores.btnLeer.Enabled))
         Assert.Equal(Maquina(2, "lcs").ToString, contadores.txtContadorSalida.Text)
         Assert.False(contadores.cmdGuardar.Enabled)
         contadores.Close()
+        Maquinas(2).Puerto = 9099
+        Try
+            contadores = New FormContadores
+            contadores.Show()
+            Assert.True(Esperar(Function() contadores.btnLeer.Enabled))
+            Assert.Equal("Error", contadores.txtContadorEntrada.Text)
+            contadores.Close()
+        Finally
+            Maquinas(2).Puerto = 9002
+        End Try
     End Sub
 
     <Fact>

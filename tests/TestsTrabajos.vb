@@ -70,7 +70,10 @@ Public Class TestsTrabajos
             DarPremio(5, 3)
             Assert.True(Esperar(Function() Maquinas(5).PremioPendiente))
             Assert.Equal(3, Maquinas(5).premio)
+            Maquinas(6).Puerto = 9099
+            Assert.True(Esperar(Function() tpv.rtLog.Text.Contains("Respueste invalida en la máquina número6")))
         Finally
+            Maquinas(6).Puerto = 9006
             Maquina(5, "bsp")
             CerrarTpv()
         End Try
@@ -82,18 +85,33 @@ Public Class TestsTrabajos
         Try
             Assert.True(Esperar(Function() Maquinas(1).conectada))
             Dim entradas As Integer = Maquina(1, "lce")
-            Responder(Sub() BotonMaquina(tpv, 1).PerformClick(), alAbrir:=Sub(f)
-                                                                           Dim venta = DirectCast(f, FormVenta)
-                                                                           venta.BotonCreditos2.PerformClick()
-                                                                           venta.BeginInvoke(Sub() venta.cmdAcreditar.PerformClick())
-                                                                       End Sub)
+            Dim vender = Sub() Responder(Sub() BotonMaquina(tpv, 1).PerformClick(), alAbrir:=Sub(f)
+                                                                                             Dim venta = DirectCast(f, FormVenta)
+                                                                                             venta.BotonCreditos2.PerformClick()
+                                                                                             venta.BeginInvoke(Sub()
+                                                                                                                   venta.cmdAcreditar.PerformClick()
+                                                                                                                   If venta.Visible Then venta.Close()
+                                                                                                               End Sub)
+                                                                                         End Sub)
+            vender()
             Assert.Equal(entradas + 4, Maquina(1, "lce"))
             Assert.Equal(100, CInt(Consultar(False, "SELECT importe FROM ventas WHERE id_caja = @p0 AND ventapago = 'venta'", MySettings.Default.NCaja)))
             Assert.Equal("100.00 RD$", tpv.txtTotal.Text)
             Dim resumen = Application.OpenForms.OfType(Of FormReqVenta).Single()
             Assert.Equal("4 Créditos confirmados", resumen.lblConfirmados.Text)
             resumen.Close()
+            ' Contadores que sólo se leen al quinto intento, antes y después de acreditar.
+            Dim lenta = MaquinaLenta(1, 4)
+            Maquinas(1).Puerto = CType(lenta.LocalEndpoint, Net.IPEndPoint).Port
+            Dim inicioLog As Integer = IO.File.ReadAllText("log.txt").Length
+            vender()
+            Assert.Equal(entradas + 8, Maquina(1, "lce"))
+            Assert.Equal(200, CInt(Consultar(False, "SELECT SUM(importe) FROM ventas WHERE id_caja = @p0", MySettings.Default.NCaja)))
+            Assert.Contains("Contador de entrada despues de acreditar: " & (entradas + 8), IO.File.ReadAllText("log.txt").Substring(inicioLog))
+            Application.OpenForms.OfType(Of FormReqVenta).Single().Close()
+            lenta.Stop()
         Finally
+            Maquinas(1).Puerto = 9001
             CerrarTpv()
         End Try
     End Sub
