@@ -58,7 +58,7 @@ Partial Public Class FormTPV
                     Me.Invoke(Sub()
                     If My.Settings.CajaAbierta Then
                         If Maquinas(i).conectada Then
-                            HabilitarMaquina(i)
+                            If Maquinas(i).IntentosDeConexion = 0 Then HabilitarMaquina(i)
                         Else
                             InhabilitarMaquina(i)
 
