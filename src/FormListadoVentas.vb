@@ -403,7 +403,7 @@ Public Class FormListadoVentas
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdConsultar.Click
+    Private Sub cmdConsultar_Click(sender As Object, e As EventArgs) Handles cmdConsultar.Click
         CajaActual()
         lblTituloReportes.Text = "Reporte de ventas en caja actual"
     End Sub
@@ -412,7 +412,7 @@ Public Class FormListadoVentas
         RellenarVentasGrid2()
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Me.Close()
         Me.Dispose()
     End Sub

@@ -192,7 +192,7 @@ Public Class FormListadoVentas2
         txtTotalVentas.Visible = False
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
+    Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
         RellenarGrid()
     End Sub
 

@@ -228,7 +228,7 @@ Public Class FormLogin
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
+    Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
         ComprobarUsuario(txtUsuario.Text, txtPass.Text)
     End Sub
 

@@ -63,7 +63,7 @@ Public Class FormMonitorSerie
 
     End Sub
 
-    Private Sub btnSend_Click(sender As System.Object, e As System.EventArgs) Handles cmdLeer.Click
+    Private Sub cmdLeer_Click(sender As System.Object, e As System.EventArgs) Handles cmdLeer.Click
         RichTextBox1.Text = ""
         txtIp.Text = ""
         txtMascara.Text = ""
@@ -84,7 +84,7 @@ Public Class FormMonitorSerie
     ''' DataReceived fires off the interface thread, so controls are updated through BeginInvoke,
     ''' which does not wait for mostar, so closing the port on the interface thread cannot block.
     ''' </summary>
-    Private Sub sp3_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
+    Private Sub SerialPort1_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim mensaje As String = SerialPort1.ReadExisting
         Dim otroHilo = New delegado(AddressOf mostar)  'objeto delegado
         If Me.IsHandleCreated Then Me.BeginInvoke(otroHilo, mensaje)  'me lo ejecuta en el hilo de la interfaz

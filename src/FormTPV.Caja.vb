@@ -294,7 +294,7 @@ Partial Public Class FormTPV
     ''' The banca cannot be reconfigured while a box is open, because opening and closing use
     ''' My.Settings.idBanca.
     ''' </summary>
-    Private Sub CmdConfig_Click(sender As Object, e As EventArgs) Handles CmdConfigBanca.Click
+    Private Sub CmdConfigBanca_Click(sender As Object, e As EventArgs) Handles CmdConfigBanca.Click
         'Habre el formulario de configuracion de banca
         If Not My.Settings.CajaAbierta Then
             FormConfigBanca.ShowDialog()
@@ -391,7 +391,7 @@ Partial Public Class FormTPV
 
     End Sub
 
-    Private Sub cmdCloud_Click(sender As Object, e As EventArgs) Handles cmdSync.Click
+    Private Sub cmdSync_Click(sender As Object, e As EventArgs) Handles cmdSync.Click
 
         FormularioTpv.CambiarTotal()
 
@@ -433,7 +433,7 @@ Partial Public Class FormTPV
         FormConfiguracion.ShowDialog()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdLog.Click
+    Private Sub cmdLog_Click(sender As Object, e As EventArgs) Handles cmdLog.Click
 
         Process.Start("notepad.exe", My.Computer.FileSystem.CurrentDirectory & "\log.txt")
 

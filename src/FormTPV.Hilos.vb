@@ -242,7 +242,7 @@ Partial Public Class FormTPV
         formulario.Show()
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         CheckMaquina(2)
     End Sub
 

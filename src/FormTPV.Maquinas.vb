@@ -336,7 +336,7 @@ Partial Public Class FormTPV
 
     End Sub
 
-    Private Sub mnuItmPropiedades_Click1(ByVal sender As Object, ByVal e As EventArgs) Handles mnuItmPropiedades.Click
+    Private Sub mnuItmPropiedades_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuItmPropiedades.Click
         FormPropMaquina.Text = "Propiedades máquina " & MaquinaActual.Posicion.ToString
         FormPropMaquina.ShowDialog()
     End Sub
