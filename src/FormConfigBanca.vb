@@ -16,7 +16,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Cliente")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Cliente")
         End Try
     End Sub
     Private Sub insertarBanca(idCliente As Integer, idBanca As String)
@@ -31,7 +31,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Banca")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Banca")
         End Try
     End Sub
     Private Sub insertarModelo(idModelo As Integer, Nombre As String)
@@ -45,7 +45,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Modelo")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Modelo")
         End Try
     End Sub
     Private Sub insertarMaquina(IdMaquina As Integer, IdModelo As Integer)
@@ -59,7 +59,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Máquina")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Máquina")
         End Try
     End Sub
     Private Sub insertarPosicion(idPosicion As Integer, idBanca As String, nposicion As Integer)
@@ -74,7 +74,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Posicion")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Posicion")
         End Try
     End Sub
     Private Sub insertarInstalacion(IdInstalacion As Integer, IdPosicion As Integer, IdMaquina As Integer)
@@ -90,7 +90,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Instalación")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Instalación")
         End Try
     End Sub
     ''' <summary>
@@ -109,7 +109,7 @@ Public Class FormConfigBanca
             con.Close()
             End Using
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Contando máquinas")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Contando máquinas")
         End Try
         Return contador
     End Function
@@ -231,7 +231,7 @@ Public Class FormConfigBanca
             cboconsorcios.SelectedIndex = -1
             conexion.Close()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error llenando combo consorcios", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error llenando combo consorcios", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If conexion.State = ConnectionState.Open Then conexion.Close()
         End Try
@@ -270,7 +270,7 @@ Public Class FormConfigBanca
             cboBancas.BackColor = Color.White
             datagridv.Rows.Clear()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error llenando combo Bancas", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error llenando combo Bancas", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If conexion.State = ConnectionState.Open Then conexion.Close()
         End Try

@@ -179,13 +179,13 @@ Public Class FormConfigDB
 
             If conexion.State = ConnectionState.Open Then
                 devolver = True
-                cn = conexion.ConnectionString.ToString
+                cn = conexion.ConnectionString
                 MsgBox("Conexión correcta a" & cn)
                 conexion.Close()
 
             End If
         Catch ex As SqlException
-            MsgBox("Error al conectar: " & ex.Message.ToString)
+            MsgBox("Error al conectar: " & ex.Message)
             devolver = False
             conexion.Close()
         End Try
@@ -215,13 +215,13 @@ Public Class FormConfigDB
 
             If conexion.State = ConnectionState.Open Then
                 devolver = True
-                cn = conexion.ConnectionString.ToString
+                cn = conexion.ConnectionString
                 MsgBox("Conexión correcta a" & cn)
                 conexion.Close()
 
             End If
         Catch ex As SqlException
-            MsgBox("Error al conectar: " & ex.Message.ToString)
+            MsgBox("Error al conectar: " & ex.Message)
             devolver = False
             conexion.Close()
         End Try

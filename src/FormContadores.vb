@@ -108,7 +108,7 @@ Public Class FormContadores
             cmdGuardar.Enabled = True
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Guardando Contadores.")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Guardando Contadores.")
             cmdGuardar.Enabled = True
         End Try
 

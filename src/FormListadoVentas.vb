@@ -60,7 +60,7 @@ Public Class FormListadoVentas
             CadenaConexion.Close()
             cmd.Dispose()
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Calculando Total Ventas")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Calculando Total Ventas")
         End Try
         Return total
     End Function
@@ -95,7 +95,7 @@ Public Class FormListadoVentas
             CadenaConexion.Close()
             cmd.Dispose()
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Calculando Total Cajas")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Calculando Total Cajas")
         End Try
         Return total
 
@@ -140,7 +140,7 @@ Public Class FormListadoVentas
 
         ' FormatNumber with 2 decimals turns 1234 into "1,234.00" under a culture that groups with
         ' commas, and then " RD$" is appended.
-        txtTotal.Text = FormatNumber(VentaTotal("CajaActual"), 2).ToString & " RD$"
+        txtTotal.Text = FormatNumber(VentaTotal("CajaActual"), 2) & " RD$"
     End Sub
 
     Private Sub TotalHoy()
@@ -171,7 +171,7 @@ Public Class FormListadoVentas
         DataGridVentas.Sort(DataGridVentas.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
         DataGridVentas.Sort(DataGridVentas.Columns(2), System.ComponentModel.ListSortDirection.Ascending)
         Cn.Close()
-        txtTotal.Text = FormatNumber(VentaTotal("VentasHoy"), 2).ToString & " RD$"
+        txtTotal.Text = FormatNumber(VentaTotal("VentasHoy"), 2) & " RD$"
     End Sub
 
     Private Sub DataGridView_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
@@ -230,7 +230,7 @@ Public Class FormListadoVentas
             If dt.Rows.Count > 0 Then combo.SelectedIndex = 0
             combo.BackColor = Color.White
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error llenando combo Cajas", _
+            MessageBox.Show(ex.Message, "Error llenando combo Cajas", _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If cn.State = ConnectionState.Open Then cn.Close()
@@ -282,7 +282,7 @@ Public Class FormListadoVentas
         DataGridVentas.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         Cn.Close()
-        txtTotal.Text = FormatNumber(CajasTotal(), 2).ToString & " RD$"
+        txtTotal.Text = FormatNumber(CajasTotal(), 2) & " RD$"
     End Sub
 
     Public Sub RellenarVentasGrid2()
@@ -315,7 +315,7 @@ Public Class FormListadoVentas
         DataGridVentas.Sort(DataGridVentas.Columns(2), System.ComponentModel.ListSortDirection.Ascending)
         Cn.Close()
 
-        txtTotal.Text = FormatNumber(VentaTotal("FiltradoCaja"), 2).ToString & " RD$"
+        txtTotal.Text = FormatNumber(VentaTotal("FiltradoCaja"), 2) & " RD$"
     End Sub
 
 
@@ -366,7 +366,7 @@ Public Class FormListadoVentas
             Cn.Close()
             ' TotalCajasPorNumero runs after this line and overwrites txtTotal, so the total shown
             ' is the sum for the caja-number range, not the date range.
-            txtTotal.Text = FormatNumber(CajasTotal(), 2).ToString & " RD$"
+            txtTotal.Text = FormatNumber(CajasTotal(), 2) & " RD$"
             TotalCajasPorNumero()
         Catch ex As SqlException
             ' The error is recorded through VariablesGlobales.InsertarError instead of being
@@ -397,7 +397,7 @@ Public Class FormListadoVentas
             End If
 
             cn.Close()
-            txtTotal.Text = FormatNumber(toatal, 2).ToString & " RD$"
+            txtTotal.Text = FormatNumber(toatal, 2) & " RD$"
         Catch ex As SqlException
         End Try
 

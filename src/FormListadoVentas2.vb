@@ -167,14 +167,14 @@ Public Class FormListadoVentas2
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "Rellenando Ventas Grid")
         End Try
         'Poniendo el texto del total de Ventas
-        txtTotalVentas.Text = FormatNumber(TotalConsultaVentasGrid(ncaja), 2).ToString
+        txtTotalVentas.Text = FormatNumber(TotalConsultaVentasGrid(ncaja), 2)
     End Sub
 
     Private Sub RellenarGrid()
         ConsultaCajasGrid()
         ' The total uses the same date and register filters as the grid. FormatNumber gives 2
         ' decimals, e.g. 1234.5 becomes "1,234.50" under a culture with comma grouping.
-        txtTotalCajas.Text = FormatNumber(TotalConsultaCajasGrid(), 2).ToString 'Por defecto 2 decimales
+        txtTotalCajas.Text = FormatNumber(TotalConsultaCajasGrid(), 2) 'Por defecto 2 decimales
     End Sub
 
     Private Sub cmdSalir_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click

@@ -15,7 +15,7 @@ Public Class FormLogin
             conexion.ConnectionString = cadena
             conexion.Open()
         Catch ex As SqlException
-            MsgBox("Error al conectar al servidor (Conectar DB) " & vbCrLf & vbCrLf & ex.Message.ToString, MsgBoxStyle.Critical)
+            MsgBox("Error al conectar al servidor (Conectar DB) " & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
             conectado = False
         End Try
 
@@ -56,7 +56,7 @@ Public Class FormLogin
             ' Nos queda saber si el login ha sido correcto o ha fallado
             If UsuarioValido Then
                 If UserExist = 0 Then
-                    UsuarioActual.IdUsuario = CStr(0)
+                    UsuarioActual.IdUsuario = "0"
                 Else
                     UsuarioActual.NombreUsuario = usuario
                     DatosUsuarioActual(usuario)
@@ -92,7 +92,7 @@ Public Class FormLogin
             End If
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Login")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Login")
             DataBaseActual.Conectado = False
             Me.Close()
             MDIPrincipal.Close()
@@ -123,11 +123,11 @@ Public Class FormLogin
             End If
 
             UsuarioActual.IdUsuario = CStr(readerData.Item("id_empleado"))
-            UsuarioActual.Nombre = CStr(readerData.Item("nombre") & " " & readerData.Item("apellidos"))
+            UsuarioActual.Nombre = readerData.Item("nombre") & " " & readerData.Item("apellidos")
             sqlConnection.Close()
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Datos Usuario")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Datos Usuario")
             DataBaseActual.Conectado = False
             Me.Close()
             MDIPrincipal.Close()
@@ -157,7 +157,7 @@ Public Class FormLogin
             sqlConnection.Close()
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Nivel")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Nivel")
             DataBaseActual.Conectado = False
             Me.Close()
             MDIPrincipal.Close()
@@ -211,7 +211,7 @@ Public Class FormLogin
             cmdInsertar.ExecuteNonQuery()
             cnn.Close()
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando empleado")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando empleado")
         End Try
     End Sub
 
@@ -224,7 +224,7 @@ Public Class FormLogin
             cmdInsertar.ExecuteNonQuery()
             cnn.Close()
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando cliente")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando cliente")
         End Try
     End Sub
 

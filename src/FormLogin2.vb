@@ -32,7 +32,7 @@ Public Class FormLogin2
             End Using
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, Title:="Insertando empleado")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Title:="Insertando empleado")
         End Try
     End Sub
 
@@ -60,7 +60,7 @@ Public Class FormLogin2
             End Using
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, Title:="Insertando cliente")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Title:="Insertando cliente")
         End Try
     End Sub
 

@@ -48,7 +48,7 @@ Public Class FormMonitorSerie
                 txtIp.Enabled = True
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Puerto serie")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Puerto serie")
         End Try
 
     End Sub
@@ -131,7 +131,7 @@ Public Class FormMonitorSerie
             End If
         Catch ex As Exception
             ' Too few fields also land here as an index error.
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Al leer configuración módulo")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Al leer configuración módulo")
         End Try
 
     End Sub

@@ -15,7 +15,7 @@ Public Class FormPago
         cmdPagar.Enabled = False
 
         txtnmaquina.Text = MaquinaActual.Posicion.ToString
-        txtcrd.Text = Maquinas(MaquinaActual.Posicion.ToString).premio * Maquinas(MaquinaActual.Posicion.ToString).ValorToken
+        txtcrd.Text = Maquinas(MaquinaActual.Posicion).premio * Maquinas(MaquinaActual.Posicion).ValorToken
         ' This placeholder value is the stored prize times ValorToken. LeerPago overwrites it with
         ' the value read live from the machine.
         txtfecha.Text = Date.Now.ToShortDateString
@@ -152,7 +152,7 @@ Public Class FormPago
 
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "InsertarPago")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "InsertarPago")
             cnndestino.Close()
             Return False
 
@@ -180,7 +180,7 @@ Public Class FormPago
 
             Dim intentos As Integer = 0
             Dim parciales_borrados As Boolean = False
-            Dim respuesta_pago As String = CStr(0)
+            Dim respuesta_pago As String = "0"
             Dim pagorealizado As Boolean = False
 
             cmdPagar.Enabled = False
@@ -309,7 +309,7 @@ Public Class FormPago
 
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Pago")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Pago")
 
         Finally
             ' Finally releases SocketOcupado on every exit, including the early Returns.
@@ -321,7 +321,7 @@ Public Class FormPago
 
     Private Sub txtcrd_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtcrd.TextChanged
         ' FormatNumber with 2 decimals in the current culture, for example 750 becomes 750.00 RD$.
-        txtPago.Text = FormatNumber(txtcrd.Text, 2).ToString & " RD$"
+        txtPago.Text = FormatNumber(txtcrd.Text, 2) & " RD$"
     End Sub
 
     Private Sub TimerTimeout_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerTimeout.Tick

@@ -37,7 +37,7 @@ Public Class FormRecaudacion
 
         Catch ex As SqlException
             ' After the message, the function returns its default of 0.
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Calculando Total Cajas")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Calculando Total Cajas")
             MiConexion.Close()
             MiComando.Dispose()
         End Try
@@ -59,9 +59,8 @@ Public Class FormRecaudacion
         lblInstalacion.Text = CStr(Maquinas(MaquinaActual.Posicion).Instalacion)
         lblDiasSinRec.Text = CStr(DiasSinRecaudar())
 
-        ' The short-date round trip drops the time, so 7 days gives the date seven days before
-        ' today at 00:00.
-        Dim dTempFecha As Date = CDate(Date.Now.ToShortDateString)
+        ' Today has no time, so 7 days gives the date seven days before today at 00:00.
+        Dim dTempFecha As Date = Date.Today
         dTempFecha = dTempFecha.AddDays(-DiasSinRecaudar())
         lblRecAnterior.Text = dTempFecha.ToString()
 

@@ -30,7 +30,7 @@ Partial Public Class FormTPV
             InhabilitarTodasLasMaquinas()
         Catch ex As SqlException
             conn.Close()
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Cerrando")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Cerrando")
             MsgBox("No se ha podido cerrar caja")
             Return
 
@@ -80,7 +80,7 @@ Partial Public Class FormTPV
             Return numero
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Obteniendo Número de caja")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Obteniendo Número de caja")
             Return 0
         End Try
 
@@ -106,7 +106,7 @@ Partial Public Class FormTPV
             comandolocal.Dispose()
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando caja en local.")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando caja en local.")
         End Try
 
     End Sub
@@ -140,7 +140,7 @@ Partial Public Class FormTPV
             comandoe.Dispose()
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Abriendo Caja y copiando contadores")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Abriendo Caja y copiando contadores")
 
         End Try
     End Sub
@@ -192,15 +192,14 @@ Partial Public Class FormTPV
  Caja"
             lblNCaja.Text = My.Settings.NCaja.ToString
             lblNCaja.ForeColor = Color.Blue
-            txtTotal.Text = (FormatNumber(0, 2)).ToString & " RD$"    'El contenido de la caja
-            ' lblNCaja.Text was just set from NCaja, so this passes the cloud-assigned id. A
-            ' failure here only shows a message; the cloud box stays open.
-            InsertarCajaEnLocal(Convert.ToInt32(lblNCaja.Text))
+            txtTotal.Text = FormatNumber(0, 2) & " RD$"    'El contenido de la caja
+            ' A failure here only shows a message; the cloud box stays open.
+            InsertarCajaEnLocal(My.Settings.NCaja)
             Dim eventoEscritura = "Abierta la caja Nº" & salida.Value.ToString & " por el usuario " & UsuarioActual.Nombre
             My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbNewLine & Now() & "--> " & eventoEscritura, True)
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Abriendo Caja")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Abriendo Caja")
 
         End Try
     End Sub
@@ -376,7 +375,7 @@ Partial Public Class FormTPV
 
         Catch ex As SqlException
             conL.Close()
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Pago")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Pago")
         End Try
 
         CambioDatos = True
@@ -621,7 +620,7 @@ Partial Public Class FormTPV
             eventoEscritura = "no se han podido guardar los contadores de caja en la máquina" & IdMaquina
             EscribirTextLog(eventoEscritura)
             InsertarError(eventoEscritura, IdMaquina)
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Guardando contadores de caja")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Guardando contadores de caja")
             conexion.Close()
             Return False
         End Try
@@ -663,8 +662,8 @@ Partial Public Class FormTPV
             conexion.Open()
             reader = cmd.ExecuteReader()
             If reader.Read Then
-                Maquinas(NumMaquina).CEntradaCaja = reader("CEntradasInicialesCaja").ToString
-                Maquinas(NumMaquina).CSalidaCaja = reader("CSalidasInicialesCaja").ToString
+                Maquinas(NumMaquina).CEntradaCaja = reader("CEntradasInicialesCaja")
+                Maquinas(NumMaquina).CSalidaCaja = reader("CSalidasInicialesCaja")
 
             End If
 
@@ -673,7 +672,7 @@ Partial Public Class FormTPV
 
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Rellenando datos banca")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Rellenando datos banca")
             Me.Close()
             MDIPrincipal.Close()
             Application.Exit()

@@ -12,7 +12,7 @@ Partial Public Class FormTPV
             CadenaConexionLocal.Open()
             Dim ConsultaLocal As New SqlCommand("SELECT COUNT(*) FROM ventas WHERE confirmado='0'", CadenaConexionLocal)
             ' If there are no unconfirmed sales, the method ends here, before the confirm pass.
-            Dim resultado As Int64 = Convert.ToInt32(ConsultaLocal.ExecuteScalar())
+            Dim resultado As Integer = Convert.ToInt32(ConsultaLocal.ExecuteScalar())
             If resultado = 0 Then
                 'Si no hay ventas nuevas, salimos de aquí
                 CadenaConexionLocal.Close()
@@ -145,7 +145,7 @@ Partial Public Class FormTPV
 
         Catch ex As SqlException
             CadenaConexionNube.Close()
-            MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical, "Copiando Venta a la Nube")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Copiando Venta a la Nube")
         End Try
 
         ' This is set after the Try, so it becomes True even when the insert raised an
@@ -241,7 +241,7 @@ Partial Public Class FormTPV
             cadenaConexionBase.Close()
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical, "Contando máquinas")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Contando máquinas")
             ' A failed count closes this form and MDIPrincipal and ends the application. ntotal is
             ' still 0 when returned.
             Me.Close()
@@ -344,7 +344,7 @@ Partial Public Class FormTPV
             ' The reader keeps this connection busy until here.
             cnTotales.Close()
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical, "Rellenando máquinas")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Rellenando máquinas")
             Me.Close()
             MDIPrincipal.Close()
             Application.Exit()
@@ -429,7 +429,7 @@ Partial Public Class FormTPV
             cadenaConexionBase.Close()
 
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString(), MsgBoxStyle.Critical, "Rellenando datos banca")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Rellenando datos banca")
             Me.Close()
             MDIPrincipal.Close()
             Application.Exit()
@@ -439,7 +439,7 @@ Partial Public Class FormTPV
     Public Sub CambiarTotal()
         ' FormatNumber always shows two decimals and groups digits by the regional settings. For
         ' example, 1500 shows as "1,500.00 RD$" under en-US settings.
-        txtTotal.Text = FormatNumber(TotalVentasLocal(), 2).ToString() & " RD$"
+        txtTotal.Text = FormatNumber(TotalVentasLocal(), 2) & " RD$"
         ' Red is set here but never reset, so after one negative total the box stays red until
         ' ForeColor is changed elsewhere.
         If (TotalVentasLocal()) < 0 Then
@@ -495,7 +495,7 @@ Partial Public Class FormTPV
         End If
 
 
-        txtTotal.Text = FormatNumber(TotalVentasLocal(), 2).ToString() & " RD$"
+        txtTotal.Text = FormatNumber(TotalVentasLocal(), 2) & " RD$"
         If (TotalVentasLocal()) < 0 Then
             txtTotal.ForeColor = Color.Red
         End If

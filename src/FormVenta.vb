@@ -84,7 +84,7 @@ Public Class FormVenta
 
         ' The first preset button equals the current machine's token value. The third keeps the
         ' 500 set in the designer.
-        BotonCreditos1.Text = (VariablesGlobales.Maquinas(VariablesGlobales.MaquinaActual.Posicion).ValorToken * 1).ToString
+        BotonCreditos1.Text = VariablesGlobales.Maquinas(VariablesGlobales.MaquinaActual.Posicion).ValorToken.ToString
         BotonCreditos2.Text = "100"
         txtcrd.Text = "0"
         lblPos.Text = "Maquina Nº " & VariablesGlobales.MaquinaActual.Posicion.ToString
@@ -494,7 +494,7 @@ Public Class FormVenta
             ultimo = CInt(sqlcmd.ExecuteScalar)
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "UltimaVenta")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "UltimaVenta")
             ultimo = 0
             cn.Close()
 
@@ -531,7 +531,7 @@ Public Class FormVenta
             ' Time and date go to the procedure as text in HH:mm:ss and yyyy-MM-dd form.
             sqlcmd.Parameters.AddWithValue("@hora", DateTime.Now.ToString("HH:mm:ss"))
             sqlcmd.Parameters.AddWithValue("@instalacion", VariablesGlobales.Maquinas(VariablesGlobales.MaquinaActual.Posicion).Instalacion)
-            sqlcmd.Parameters.AddWithValue("@fecha", (DateTime.Now.ToString("yyyy-MM-dd")))
+            sqlcmd.Parameters.AddWithValue("@fecha", DateTime.Now.ToString("yyyy-MM-dd"))
             sqlcmd.Parameters.AddWithValue("@ventapago", ventapago)
             ' Always sends False, whatever value the confirmado argument has.
             sqlcmd.Parameters.AddWithValue("@confirmado", False)
@@ -543,7 +543,7 @@ Public Class FormVenta
 
             resultado = UltimaVenta(My.Settings.NCaja)
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Insertando Venta")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Insertando Venta")
             resultado = 0
             cn.Close()
         End Try

@@ -20,7 +20,7 @@ Public Class FormVentaPagoManual
             If ventapago = "pago" Then
                 insertarlocal.Parameters.AddWithValue("@importe", (Convert.ToDouble(importe) * -1))
             Else
-                insertarlocal.Parameters.AddWithValue("@importe", (Convert.ToDouble((importe))))
+                insertarlocal.Parameters.AddWithValue("@importe", Convert.ToDouble(importe))
             End If
             insertarlocal.Parameters.AddWithValue("@hora", DateTime.Now.ToString("HH:mm:ss"))
             insertarlocal.Parameters.AddWithValue("@instalacion", Maquinas(MaquinaActual.Posicion).Instalacion)
@@ -31,7 +31,7 @@ Public Class FormVentaPagoManual
             insertarlocal.ExecuteNonQuery()
             conexionlocal.Close()
         Catch exception As SqlException
-            MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "Insertando Venta")
+            MsgBox(exception.Message, MsgBoxStyle.Critical, "Insertando Venta")
             Return 0
         End Try
 
@@ -73,7 +73,7 @@ Public Class FormVentaPagoManual
             ' of failing the load.
             cboNCaja.SelectedIndex = 0
         Catch exception As Exception
-            MessageBox.Show(exception.Message.ToString, "Error llenando combo Cajas", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(exception.Message, "Error llenando combo Cajas", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If conexion.State = ConnectionState.Open Then
                 conexion.Close()
@@ -93,7 +93,7 @@ Public Class FormVentaPagoManual
             conexionlocal.Open()
             UltimaVenta = insertar.ExecuteScalar
         Catch exception As Exception
-            MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "UltimaVenta")
+            MsgBox(exception.Message, MsgBoxStyle.Critical, "UltimaVenta")
             UltimaVenta = 0
             conexionlocal.Close()
         End Try
@@ -193,7 +193,7 @@ Public Class FormVentaPagoManual
                 Me.Close()
                 Me.Dispose()
             Catch exception As SqlException
-                MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "Insertando venta o pago manual")
+                MsgBox(exception.Message, MsgBoxStyle.Critical, "Insertando venta o pago manual")
             End Try
         Else
             Exit Sub
@@ -216,11 +216,11 @@ Public Class FormVentaPagoManual
             ' amount of 500 becomes -500.0; reordering the combo items flips the sign.
             If ventapago = 1 Then
                 importe = importe * -1
-                insertarlocal.Parameters.AddWithValue("@importe", (Convert.ToDouble((importe))))
+                insertarlocal.Parameters.AddWithValue("@importe", Convert.ToDouble(importe))
                 insertarlocal.Parameters.AddWithValue("@ventapago", "pago")
             Else
 
-                insertarlocal.Parameters.AddWithValue("@importe", (Convert.ToDouble((importe))))
+                insertarlocal.Parameters.AddWithValue("@importe", Convert.ToDouble(importe))
                 insertarlocal.Parameters.AddWithValue("@ventapago", "venta")
             End If
             insertarlocal.Parameters.AddWithValue("@confirmado", False)
@@ -228,7 +228,7 @@ Public Class FormVentaPagoManual
             insertarlocal.ExecuteNonQuery()
             conexionlocal.Close()
         Catch exception As SqlException
-            MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "InsertarPago")
+            MsgBox(exception.Message, MsgBoxStyle.Critical, "InsertarPago")
             conexionlocal.Close()
             Return False
         End Try
@@ -253,7 +253,7 @@ Public Class FormVentaPagoManual
             If ventapago = 1 Then
                 insertarremoto.Parameters.AddWithValue("@importe", (Convert.ToDouble(importe) * -1))
             Else
-                insertarremoto.Parameters.AddWithValue("@importe", (Convert.ToDouble((importe))))
+                insertarremoto.Parameters.AddWithValue("@importe", Convert.ToDouble(importe))
             End If
 
             insertarremoto.Parameters.AddWithValue("@fecha", fecha)
@@ -262,7 +262,7 @@ Public Class FormVentaPagoManual
             insertarremoto.ExecuteNonQuery()
             conexionremota.Close()
         Catch exception As SqlException
-            MsgBox(exception.Message.ToString, MsgBoxStyle.Critical, "Insertando pago manual")
+            MsgBox(exception.Message, MsgBoxStyle.Critical, "Insertando pago manual")
             conexionremota.Close()
             Return False
         End Try

@@ -200,8 +200,7 @@ Public Class Slot
 
             Dim u As String = SendCommand("ku", 6000, 6000, withCrlf)
             If (Int32.TryParse(u, x)) Then
-                ' Returning u converts the parsed text to the Integer result.
-                Return u
+                Return x
             Else
                 Return -1
             End If

@@ -224,7 +224,7 @@ Public Module VariablesGlobales
         Try
             Return CInt(UsuarioNube("COUNT(*)", usuario, password))
         Catch ex As SqlException
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Login")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Login")
             Return 0
         End Try
     End Function
