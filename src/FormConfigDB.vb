@@ -169,7 +169,6 @@ Public Class FormConfigDB
         Dim cn As String
 
         Dim conexion As SqlConnection
-        Dim devolver As Boolean
 
         cn = "Server=" & cboInstancias.Text & "; database=" & cboBases.Text & "; integrated security=yes"
         conexion = New SqlConnection(cn)
@@ -178,7 +177,6 @@ Public Class FormConfigDB
             conexion.Open()
 
             If conexion.State = ConnectionState.Open Then
-                devolver = True
                 cn = conexion.ConnectionString
                 MsgBox("Conexión correcta a" & cn)
                 conexion.Close()
@@ -186,7 +184,6 @@ Public Class FormConfigDB
             End If
         Catch ex As SqlException
             MsgBox("Error al conectar: " & ex.Message)
-            devolver = False
             conexion.Close()
         End Try
     End Sub
@@ -202,7 +199,6 @@ Public Class FormConfigDB
 
         Dim cn As String
         Dim conexion As SqlConnection
-        Dim devolver As Boolean
 
         cn = "Server=" & cboInstancias.Text & "; database=" & cboBases.Text & "; User Id=" &
         txtUsuario.Text & "; Password=" & txtPass.Text & If(txtUsuario.Text = "", "; integrated security=yes", "; Persist Security Info=True")
@@ -214,7 +210,6 @@ Public Class FormConfigDB
             conexion.Open()
 
             If conexion.State = ConnectionState.Open Then
-                devolver = True
                 cn = conexion.ConnectionString
                 MsgBox("Conexión correcta a" & cn)
                 conexion.Close()
@@ -222,7 +217,6 @@ Public Class FormConfigDB
             End If
         Catch ex As SqlException
             MsgBox("Error al conectar: " & ex.Message)
-            devolver = False
             conexion.Close()
         End Try
 

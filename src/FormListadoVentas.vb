@@ -105,7 +105,6 @@ Public Class FormListadoVentas
     ''' the caller, including FormListadoVentas_Load.
     ''' </summary>
     Public Sub CajaActual()
-        Dim Results As Integer = 0
         Dim cmd As New SqlDataAdapter
         ' Rows are read through CadenaConexionNube, where ventas_caja is, as the total below comes
         ' from VentaTotal.
@@ -144,7 +143,6 @@ Public Class FormListadoVentas
     End Sub
 
     Private Sub TotalHoy()
-        Dim Results As Integer = 0
         Dim cmd As New SqlDataAdapter
         Dim Cn As New SqlConnection(My.Settings.CadenaConexionNube)
         Dim query As String = "SELECT id_caja, Empleado, Fecha, Hora, Máquina, Nº, Monto, Confirmado FROM ventas_caja WHERE (id_banca=@banca) AND Fecha = @hoy;"
@@ -249,7 +247,6 @@ Public Class FormListadoVentas
     End Sub
 
     Private Sub RellenaCajasGrid()
-        Dim Results As Integer = 0
         Dim cmd As New SqlDataAdapter
         Dim Cn As New SqlConnection(My.Settings.CadenaConexionNube)
         ' CONVERT style 1 on money gives comma-grouped text with two decimals, so 1234.5 shows as
@@ -286,7 +283,6 @@ Public Class FormListadoVentas
     End Sub
 
     Public Sub RellenarVentasGrid2()
-        Dim Results As Integer = 0
 
         Dim cmd As New SqlDataAdapter
 
@@ -324,7 +320,6 @@ Public Class FormListadoVentas
     End Function
 
     Private Sub RellenaCajasGridPorNumero()
-        Dim Results As Integer = 0
 
         Dim cmd As New SqlDataAdapter
         Dim Cn As New SqlConnection(My.Settings.CadenaConexionNube)

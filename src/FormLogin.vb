@@ -25,8 +25,6 @@ Public Class FormLogin
     End Sub
 
     Public Function ComprobarUsuario(usuario As String, password As String) As Integer
-        Dim cadena As String
-        cadena = My.Settings.CadenaConexionLocal
         Dim ConnectionString As String
         Try
             ' 1. Antes de nada cerramos la sesión del usuario

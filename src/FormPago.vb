@@ -10,7 +10,7 @@ Public Class FormPago
     Private Sub FormPago_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' LeerPago runs on HiloLeerPago and sets control properties through Invoke; cross-thread
         ' checks are turned off for this form.
-        Me.CheckForIllegalCrossThreadCalls = False
+        Control.CheckForIllegalCrossThreadCalls = False
         txtcrd.BackColor = Color.White
         cmdPagar.Enabled = False
 
@@ -121,7 +121,6 @@ Public Class FormPago
 
     Private Function InsertarPago() As Boolean
         'inserta el ingreso del pago en la tabla de ventas para que salga en la hoja de caja
-        Dim PagoRealizado As Boolean = False
         Dim cnndestino As New SqlConnection(My.Settings.CadenaConexionLocal)
 
         Try
@@ -147,7 +146,6 @@ Public Class FormPago
             cnndestino.Open()
             cmdInsertarVentas.ExecuteNonQuery()
             cnndestino.Close()
-            PagoRealizado = True
 
 
 
@@ -157,7 +155,7 @@ Public Class FormPago
             Return False
 
         End Try
-        Return PagoRealizado
+        Return True
 
     End Function
 

@@ -53,7 +53,6 @@ Public Class FormRecaudacion
 
         lblFechaHoy.Text = Date.Now.ToShortDateString
 
-        lblMaquina.Text = CStr(MaquinaActual.Posicion)
         ' This must run before DiasSinRecaudar, because the query reads the installation from this
         ' label.
         lblInstalacion.Text = CStr(Maquinas(MaquinaActual.Posicion).Instalacion)

@@ -478,7 +478,6 @@ Partial Public Class FormTPV
         Dim i As Integer = 1
         Dim n As Integer = 0
         Dim C As Long = -1
-        Dim Error1 As Boolean = False
         Dim MensajeError As String
         ActualizandoContadores = True
         Try
@@ -631,9 +630,7 @@ Partial Public Class FormTPV
     Private Sub ConsultarTodosContadoresCajaLocal()
 
         ' Positions run from 1 to NumeroMaquinas, the same range Maquinas is indexed by elsewhere.
-        Dim totalMaquinas As Integer = NumeroMaquinas
-
-        For i As Integer = 1 To totalMaquinas
+        For i As Integer = 1 To NumeroMaquinas
 
             ConsultarContadoresCajaLocal(i)
 

@@ -506,8 +506,6 @@ Partial Public Class FormTPV
             If My.Computer.Network.IsAvailable Then
                 Dim mensaje As String
                 Try
-                    Dim conRed As Boolean = True 'True = con red, false= sin red
-
                     mensaje = "Copiando Ventas"
                     My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory & "\log.txt", vbCrLf & Now & "--> " & mensaje, True)
 

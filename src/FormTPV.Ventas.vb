@@ -190,7 +190,6 @@ Partial Public Class FormTPV
             CadenaConexionLocal.Open()
 
             Dim obtenerVentas As New SqlCommand("SELECT * FROM ventas WHERE confirmado = 0", CadenaConexionLocal)
-            Dim actualizarVenta As New SqlCommand("UPDATE ventas  SET confirmado = 1 WHERE id_caja = @caja AND NVenta = @venta")
 
             Dim reader As SqlDataReader = obtenerVentas.ExecuteReader()
 

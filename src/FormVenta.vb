@@ -455,8 +455,6 @@ Public Class FormVenta
         Dim d As New Slot
         d.IP = VariablesGlobales.Maquinas(VariablesGlobales.MaquinaActual.Posicion).ip
         d.Port = VariablesGlobales.Maquinas(VariablesGlobales.MaquinaActual.Posicion).Puerto
-        Dim i As Integer = 0
-
         Dim x As Integer = -1
         Debug.Print("Borrando parciales entrada: " & x)
         x = d.DeleteParcialsIn(withCrlf)
@@ -515,9 +513,6 @@ Public Class FormVenta
 
         Try
             Dim sqlcmd As New SqlCommand("InsertarVentas", cn)
-            Dim CajaStr As String = My.Settings.NCaja.ToString
-            Dim CajaSplit() As String
-            CajaSplit = CajaStr.Split("-"c)
 
             sqlcmd.CommandType = CommandType.StoredProcedure
             sqlcmd.Parameters.AddWithValue("@id_caja", My.Settings.NCaja)

@@ -11,9 +11,6 @@ Public Class FormVentaPagoManual
         Try
             Dim conexionlocal As New SqlConnection(My.Settings.CadenaConexionLocal)
             Dim insertarlocal = New SqlCommand("InsertarVentas", conexionlocal)
-            Dim cajastring As String = My.Settings.NCaja.ToString
-            Dim cajaordenada As String()
-            cajaordenada = cajastring.Split("-")
             insertarlocal.CommandType = Data.CommandType.StoredProcedure
             insertarlocal.Parameters.AddWithValue("@id_caja", My.Settings.NCaja)
             insertarlocal.Parameters.AddWithValue("@empleado", UsuarioActual.IdUsuario)
@@ -116,8 +113,7 @@ Public Class FormVentaPagoManual
         ' SelectionChangeCommitted fills in the sale number.
         cboNCaja.SelectedIndex = -1
         cboNMaquina.Items.Clear()
-        Dim totmaq As Integer = VariablesGlobales.NumeroMaquinas
-        For index As Integer = 1 To totmaq
+        For index As Integer = 1 To VariablesGlobales.NumeroMaquinas
             cboNMaquina.Items.Add(index.ToString)
         Next
         cboVentaPago.Items.Clear()
@@ -136,7 +132,6 @@ Public Class FormVentaPagoManual
 
     Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
 
-        Dim actualizado As Integer = 0
         'Antes de insertar debemos validar los campos.
         If cboNCaja.SelectedIndex = -1 Then
             MsgBox("No hay ninguna caja seleccionada.")
@@ -171,9 +166,8 @@ Public Class FormVentaPagoManual
         ' The employee id is whatever comes before the first "-" in the form caption. The caption
         ' must start with a whole number, or CInt throws at the insert; that error is not a
         ' SqlException, so the Catch below does not handle it.
-        Dim ventapagoActual2 As String = Text
         Dim ventapago As String()
-        ventapago = Split(ventapagoActual2, "-")
+        ventapago = Split(Text, "-")
         If MsgBox("Se va insertar el registro en la tabla de ventas con los siguientes datos: " & Chr(13) & "Caja:               " & cboNCaja.SelectedValue & Chr(13) & "Nº Venta:           " & txtNVenta.Text & Chr(13) & "IdInstalacion:      " & Maquinas(cboNMaquina.Text).Instalacion & Chr(13) & "IdUsuario:          " & UsuarioActual.IdUsuario & Chr(13) & "Monto:              " & txtMonto.Text & " " & Chr(13) & "Venta/Pago:         " & cboVentaPago.Text & Chr(13) & "Fecha/Hora:         " & fechahastacoma & "--->" & hora) = MsgBoxResult.Ok Then
             'Aquí debemos insertar los datos.
             'Lo primero es insertarlo en la tabla ventas
@@ -200,7 +194,6 @@ Public Class FormVentaPagoManual
         End If
     End Sub
     Private Function InsertarVentaPago(ByVal idcaja As Integer, ByVal empleado As Integer, ByVal importe As Integer, ByVal instalacion As Integer, ByVal ventapago As Integer, ByVal fecha As String, ByVal hora As String) As Boolean
-        Dim resultado As Boolean = False
         Dim conexionlocal As New SqlConnection(My.Settings.CadenaConexionLocal)
 
         Try
@@ -232,8 +225,7 @@ Public Class FormVentaPagoManual
             conexionlocal.Close()
             Return False
         End Try
-        resultado = True
-        Return resultado
+        Return True
     End Function
     ''' <summary>
     ''' VentasManuales has no venta/pago column, so the sign of importe is the only thing that marks
@@ -241,7 +233,6 @@ Public Class FormVentaPagoManual
     ''' </summary>
     Private Function InsertarVentaPagoManual(ByVal id_caja As Integer, ByVal id_empleado As Integer, ByVal id_instalacion As Integer, ByVal importe As Integer, ByVal fecha As String, ByVal hora As String, ByVal ventapago As Integer) As Boolean
 
-        Dim resultado As Boolean = False
         Dim conexionremota As New SqlConnection(My.Settings.CadenaConexionNube)
         Try
 
@@ -266,8 +257,7 @@ Public Class FormVentaPagoManual
             conexionremota.Close()
             Return False
         End Try
-        resultado = True
-        Return resultado
+        Return True
     End Function
 
     Private Sub txtMonto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMonto.KeyPress
