@@ -367,7 +367,7 @@ Public Class FormConfigBanca
     Private Sub RellenarDataGrid()
 
     End Sub
-    Private Sub FormConfigTPV2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormConfigBanca_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.cboconsorcios.Select()
         Call RellenarComboConsorcios()
     End Sub

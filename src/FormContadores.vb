@@ -78,7 +78,7 @@ Public Class FormContadores
     Private Sub cmdGuardar_Click(sender As Object, e As EventArgs) Handles cmdGuardar.Click
         respuesta = ""
 
-        Dim CInGUIn, COutGUOut As String
+        Dim CEntradaLeida, CSalidaLeida As String
 
         Try
 
@@ -96,12 +96,12 @@ Public Class FormContadores
             Slot.SetMill(Slot.Mill.TotalOut, txtContadorSalida.Text)
 
             DelayMs(300)
-            CInGUIn = CStr(Slot.GetMill(Slot.Mill.TotalIn, True))
+            CEntradaLeida = CStr(Slot.GetMill(Slot.Mill.TotalIn, True))
             DelayMs(300)
-            COutGUOut = CStr(Slot.GetMill(Slot.Mill.TotalOut, True))
+            CSalidaLeida = CStr(Slot.GetMill(Slot.Mill.TotalOut, True))
             ' The read-back number is turned into text and compared with the typed text, so "0123"
             ' against a meter of 123 counts as a mismatch.
-            If StrComp(CInGUIn, txtContadorEntrada.Text, vbTextCompare) <> 0 Or StrComp(COutGUOut, txtContadorSalida.Text, vbTextCompare) <> 0 Then
+            If StrComp(CEntradaLeida, txtContadorEntrada.Text, vbTextCompare) <> 0 Or StrComp(CSalidaLeida, txtContadorSalida.Text, vbTextCompare) <> 0 Then
                 MsgBox("Error al guardar contadores")
             End If
 

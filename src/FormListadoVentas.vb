@@ -376,7 +376,7 @@ Public Class FormListadoVentas
     ''' shows as 0.
     ''' </summary>
     Private Sub TotalCajasPorNumero()
-        Dim toatal As Integer = 0
+        Dim total As Integer = 0
         Dim cn As New SqlConnection(My.Settings.CadenaConexionNube)
         Dim consulta As String = "SELECT Sum(total_venta) from cajas WHERE id_caja >= @desde AND id_caja <= @hasta AND id_banca = @banca"
         Dim cmd As New SqlCommand(consulta, cn)
@@ -386,13 +386,13 @@ Public Class FormListadoVentas
         Try
             cn.Open()
             If IsDBNull(cmd.ExecuteScalar()) Then
-                toatal = 0
+                total = 0
             Else
-                toatal = CInt(cmd.ExecuteScalar())
+                total = CInt(cmd.ExecuteScalar())
             End If
 
             cn.Close()
-            txtTotal.Text = FormatNumber(toatal, 2) & " RD$"
+            txtTotal.Text = FormatNumber(total, 2) & " RD$"
         Catch ex As SqlException
         End Try
 

@@ -17,7 +17,7 @@ Public Class FormMonitorSerie
 
     End Sub
 
-    Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormMonitorSerie_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         myPort = IO.Ports.SerialPort.GetPortNames()
         ' With no ports UBound is -1 and nothing is added.
         For i = 0 To UBound(myPort, 1)
@@ -82,11 +82,11 @@ Public Class FormMonitorSerie
 
     ''' <summary>
     ''' DataReceived fires off the interface thread, so controls are updated through BeginInvoke,
-    ''' which does not wait for mostar, so closing the port on the interface thread cannot block.
+    ''' which does not wait for mostrar, so closing the port on the interface thread cannot block.
     ''' </summary>
     Private Sub SerialPort1_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim mensaje As String = SerialPort1.ReadExisting
-        Dim otroHilo = New delegado(AddressOf mostar)  'objeto delegado
+        Dim otroHilo = New delegado(AddressOf mostrar)  'objeto delegado
         If Me.IsHandleCreated Then Me.BeginInvoke(otroHilo, mensaje)  'me lo ejecuta en el hilo de la interfaz
 
     End Sub
@@ -97,7 +97,7 @@ Public Class FormMonitorSerie
     ''' split on "-": 1 IP, 2 mask, 3 gateway, 4 DNS1, 5 DNS2, 6 host, 7 DHCP flag, 8 module id,
     ''' 9 inputs, 10 outputs.
     ''' </summary>
-    Sub mostar(ByVal data As String)
+    Sub mostrar(ByVal data As String)
         RichTextBox1.Text += data
         RichTextBox1.ScrollToCaret()
         Try
