@@ -95,6 +95,7 @@ Partial Class FormListadoVentas2
         '
         'DataGridVentas
         '
+        Me.DataGridVentas.AllowUserToAddRows = False
         Me.DataGridVentas.BackgroundColor = System.Drawing.SystemColors.ControlLightLight
         Me.DataGridVentas.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridVentas.Location = New System.Drawing.Point(29, 222)
@@ -233,6 +234,7 @@ Partial Class FormListadoVentas2
         '
         'DataGridVentas2
         '
+        Me.DataGridVentas2.AllowUserToAddRows = False
         Me.DataGridVentas2.BackgroundColor = System.Drawing.SystemColors.ControlLightLight
         Me.DataGridVentas2.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridVentas2.Location = New System.Drawing.Point(29, 222)

@@ -206,8 +206,26 @@ Public Class TestsTrabajos
             reportes.cmdVolverCajas.PerformClick()
             Assert.True(reportes.DataGridVentas.Visible)
         Next
-        Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, reportes.DataGridVentas.NewRowIndex))
+        ' Un clic bajo la última fila de cada rejilla no deja filas en blanco: la otra caja y la nueva consulta se pintan enteras.
+        Dim filas = Function(rejilla As DataGridView) rejilla.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+        Dim clicAlFinal = Sub(rejilla As DataGridView)
+                              Dim ultima = rejilla.GetCellDisplayRectangle(1, filas(rejilla) - 1, False)
+                              Dim clic As New MouseEventArgs(MouseButtons.Left, 1, ultima.X + 5, ultima.Bottom + 5, 0)
+                              Disparar(rejilla, "OnMouseDown", clic)
+                              Disparar(rejilla, "OnMouseUp", clic)
+                          End Sub
+        Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, 0))
+        clicAlFinal(reportes.DataGridVentas2)
+        reportes.cmdVolverCajas.PerformClick()
+        Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, 1))
+        Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM ventas WHERE id_caja = @p0", reportes.DataGridVentas.Rows(1).Cells("CajaId").Value)), filas(reportes.DataGridVentas2))
+        reportes.cmdVolverCajas.PerformClick()
+        Dim cajas As Integer = filas(reportes.DataGridVentas)
+        clicAlFinal(reportes.DataGridVentas)
         Assert.True(reportes.DataGridVentas.Visible)
+        reportes.cmdAceptar.PerformClick()
+        reportes.DataGridVentas.DrawToBitmap(New Bitmap(reportes.DataGridVentas.Width, reportes.DataGridVentas.Height), reportes.DataGridVentas.ClientRectangle)
+        Assert.Equal(cajas, filas(reportes.DataGridVentas))
         reportes.Close()
     End Sub
 
