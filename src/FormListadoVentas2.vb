@@ -212,8 +212,7 @@ Public Class FormListadoVentas2
         ' Clicks on a header return a row or column index of -1, and those are ignored.
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         If DataGridVentas.Columns(e.ColumnIndex).Name = "colBotones" Then 'Si es la columna Boton, y si hay algún registro ventas_caja asociado
-            ' A DBNull register id, or the Nothing of the empty new row, turns into an empty string,
-            ' so that row is skipped.
+            ' A DBNull register id turns into an empty string, so that row is skipped.
             If Convert.ToString(DataGridVentas.Rows(e.RowIndex).Cells("CajaId").Value).Length > 0 Then
                 'Debemos rellenar el datagrid2 ventas_caja
                 ConsultaVentasGrid(CInt(DataGridVentas.Rows(e.RowIndex).Cells("CajaId").Value))
