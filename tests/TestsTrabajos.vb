@@ -188,11 +188,12 @@ Public Class TestsTrabajos
         MySettings.Default.idBanca = "1"
         Dim reportes As New FormListadoVentas2
         reportes.Show()
+        Dim filas = Function(rejilla As DataGridView) rejilla.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
         For Each dias As Integer In {7, 30}
             reportes.DateFechaInicio.Value = Today.AddDays(-dias)
             reportes.cmdAceptar.PerformClick()
             Dim desde As Date = Today.AddDays(-dias)
-            Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM cajas WHERE id_banca = 1 AND fechahora_apertura >= @p0", desde)), reportes.DataGridVentas.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM cajas WHERE id_banca = 1 AND fechahora_apertura >= @p0", desde)), filas(reportes.DataGridVentas))
             Assert.Equal(FormatNumber(Consultar(True, "SELECT COALESCE(SUM(total_venta), 0) FROM cajas WHERE id_banca = 1 AND fechahora_apertura >= @p0", desde), 2), reportes.txtTotalCajas.Text)
             Assert.Equal({"Nº de Caja", "Total Vendido", "ventas"}, {reportes.DataGridVentas.Columns(1).HeaderText, reportes.DataGridVentas.Columns(4).HeaderText, reportes.DataGridVentas.Columns(7).HeaderText})
             Assert.Equal(8, reportes.DataGridVentas.Columns.Count)
@@ -201,13 +202,12 @@ Public Class TestsTrabajos
             Disparar(reportes.DataGridVentas, "OnCellClick", New DataGridViewCellEventArgs(7, fila))
             Assert.True(reportes.DataGridVentas2.Visible)
             Dim caja = reportes.DataGridVentas.Rows(fila).Cells("CajaId").Value
-            Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM ventas WHERE id_caja = @p0", caja)), reportes.DataGridVentas2.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal(CInt(Consultar(True, "SELECT COUNT(*) FROM ventas WHERE id_caja = @p0", caja)), filas(reportes.DataGridVentas2))
             Assert.Equal(FormatNumber(Consultar(True, "SELECT COALESCE(SUM(importe), 0) FROM ventas WHERE id_caja = @p0", caja), 2), reportes.txtTotalVentas.Text)
             reportes.cmdVolverCajas.PerformClick()
             Assert.True(reportes.DataGridVentas.Visible)
         Next
         ' Un clic bajo la última fila de cada rejilla no deja filas en blanco: la otra caja y la nueva consulta se pintan enteras.
-        Dim filas = Function(rejilla As DataGridView) rejilla.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
         Dim clicAlFinal = Sub(rejilla As DataGridView)
                               Dim ultima = rejilla.GetCellDisplayRectangle(1, filas(rejilla) - 1, False)
                               Dim clic As New MouseEventArgs(MouseButtons.Left, 1, ultima.X + 5, ultima.Bottom + 5, 0)
